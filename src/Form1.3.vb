@@ -513,7 +513,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub StopButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopButton.Click
+    Friend Sub StopButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopButton.Click
         ' Auto-run is cleared before stopping so that no new program is started after the stop.
         AutoRunProgramCheckBox.Checked = False
         controller.stopAll()
