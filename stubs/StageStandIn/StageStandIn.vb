@@ -173,6 +173,7 @@ Module StageStandIn
         Next
         port = New SerialPort(args(0), 9600)
         port.Open()
+        Console.WriteLine("Stage stand-in ready on " & args(0))
         Dim reader As New Thread(AddressOf PressButton)
         reader.IsBackground = True
         reader.Start()

@@ -1,0 +1,160 @@
+Imports System.Diagnostics
+Imports System.Reflection
+
+''' <summary>
+''' One test's stage: a folder holding stage.ini (the working folder), a pty pair made by socat, the
+''' stage stand-in on one end and Form1 on the other, started as the program starts it.
+''' </summary>
+Public Class StageRig
+    Implements IDisposable
+
+    Public ReadOnly Folder As String
+    Public ReadOnly Port As String
+    Public Form As Form1
+    Private ReadOnly socat As Process
+    Private ReadOnly standIn As Process
+
+    Public Shared ReadOnly Top As String = FindTop()
+
+    Private Shared Function FindTop() As String
+        Dim dir = AppDomain.CurrentDomain.BaseDirectory
+        While Not Directory.Exists(Path.Combine(dir, "stubs"))
+            dir = Path.GetDirectoryName(dir.TrimEnd("/"c))
+        End While
+        Return dir
+    End Function
+
+    ''' <summary>ini: stage.ini's lines under [STAGE_CONTROLLER], after COMPORT and the stage's travel.</summary>
+    Public Sub New(Optional ByVal ini As String = "", Optional ByVal axes As String = "XY", Optional ByVal options As String = "homed")
+        Folder = Path.Combine(Path.GetTempPath(), "stage-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Folder)
+        Environment.CurrentDirectory = Folder
+        Port = Path.Combine(Folder, "port")
+        File.WriteAllText("stage.ini", "[STAGE_CONTROLLER]" & vbLf & "COMPORT=" & Port & vbLf & "MaxX=2560000" & vbLf & "MaxY=2560000" & vbLf & ini & vbLf)
+        socat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & Port & " pty,raw,echo=0,link=" & Port & ".drives") With {.UseShellExecute = False})
+        WaitFor(Function() File.Exists(Port & ".drives"))
+        Dim exe = Path.Combine(Top, "stubs/StageStandIn/bin/Debug/net48/StageStandIn.exe")
+        standIn = Process.Start(New ProcessStartInfo("mono", exe & " " & Port & ".drives " & axes & " " & options) With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True})
+        standIn.StandardOutput.ReadLine()
+    End Sub
+
+    ''' <summary>Starts Form1; each answer handles, in turn, a window that opens while it starts.</summary>
+    Public Function Start(ParamArray answers As Action(Of Form)()) As Form1
+        Form = New Form1
+        Using New Dialogs(answers)
+            Form.Show()
+        End Using
+        Settle()
+        Return Form
+    End Function
+
+    ''' <summary>Waits until the controller has sent everything and no drive moves.</summary>
+    Public Sub Settle()
+        WaitFor(Function() Not Form.controller.commandsPending() And Not Form.controller.IsMotorMoving("X"c) And Not Form.controller.IsMotorMoving("Y"c))
+        Pump(300)
+    End Sub
+
+    Public Function Configs() As Configuration
+        Return CType(GetType(Form1).GetField("configs", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Form), Configuration)
+    End Function
+
+    ''' <summary>The stand-in's position counter of a drive, in steps.</summary>
+    Public Function Steps(ByVal drive As Char) As Long
+        Return Long.Parse(Form.controller.GetVariable("P", drive))
+    End Function
+
+    Public Sub PressJoystickButton()
+        standIn.StandardInput.WriteLine("B1")
+        standIn.StandardInput.Flush()
+    End Sub
+
+    Public Function Log() As String
+        Pump(500)
+        Return String.Join(vbLf, Directory.GetFiles(Folder, "*_StageLogs.txt").Select(Function(f) File.ReadAllText(f)))
+    End Function
+
+    Public Shared Sub Pump(ByVal millis As Integer)
+        Dim until = DateTime.Now.AddMilliseconds(millis)
+        While DateTime.Now < until
+            Application.DoEvents()
+            Thread.Sleep(5)
+        End While
+    End Sub
+
+    Public Shared Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 15)
+        Dim until = DateTime.Now.AddSeconds(seconds)
+        While Not condition()
+            If DateTime.Now > until Then Throw New TimeoutException("condition not met")
+            Application.DoEvents()
+            Thread.Sleep(10)
+        End While
+    End Sub
+
+    ''' <summary>Closes Form1 as the window's close does, then ends the stand-in and the link.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Form IsNot Nothing AndAlso Not Form.IsDisposed Then
+            Using New Dialogs(AddressOf Dialogs.Ok, AddressOf Dialogs.Ok)
+                Form.Close()
+            End Using
+        End If
+        standIn.Kill()
+        socat.Kill()
+        standIn.WaitForExit()
+        socat.WaitForExit()
+    End Sub
+End Class
+
+''' <summary>
+''' Answers the modal windows (message boxes and dialogs are Forms under Mono) that open while it is in
+''' use: a timer running in the modal loop hands each newly shown window to the next answer.
+''' </summary>
+Public Class Dialogs
+    Implements IDisposable
+
+    Public ReadOnly Shown As New List(Of String)
+    Private ReadOnly answers As Queue(Of Action(Of Form))
+    Private ReadOnly seen As New HashSet(Of Form)
+    Private WithEvents timer As New System.Windows.Forms.Timer With {.Interval = 50}
+
+    Public Sub New(ParamArray answers As Action(Of Form)())
+        Me.answers = New Queue(Of Action(Of Form))(answers)
+        For Each f As Form In Application.OpenForms
+            seen.Add(f)
+        Next
+        timer.Start()
+    End Sub
+
+    Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.Visible AndAlso seen.Add(f) Then
+                Shown.Add(f.Text & ": " & MessageText(f))
+                If answers.Count > 0 Then answers.Dequeue()(f)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>A message box's text, or the text of a dialog's labels.</summary>
+    Public Shared Function MessageText(ByVal f As Form) As String
+        Dim field = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        If field IsNot Nothing Then Return CStr(field.GetValue(f))
+        Return String.Join(" ", f.Controls.Find("Label1", True).Select(Function(c) c.Text))
+    End Function
+
+    Public Shared Sub Click(ByVal f As Form, ByVal text As String)
+        Dim button = All(f).OfType(Of Button).First(Function(b) b.Text = text)
+        button.PerformClick()
+    End Sub
+
+    Public Shared Function All(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(All(c)))
+    End Function
+
+    Public Shared Sub Ok(ByVal f As Form)
+        Click(f, "OK")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Stop()
+        timer.Dispose()
+    End Sub
+End Class
