@@ -327,6 +327,7 @@ Public Class Configuration
         AutoRunProgram = GPPB("STAGE_CONTROLLER", "AutoRunProgram", False)
         homeStageWhenProgramRuns = GPPB("STAGE_CONTROLLER", "RehomeOnProgramRun", False)
         lastMoveEndedInterval = GPPI("STAGE_CONTROLLER", "AutoMoveNextPositionInterval", 15)
+        programEndedInterval = GPPI("STAGE_CONTROLLER", "AutoRunProgramInterval", 15)
         StepsPerMM = GPPI("STAGE_CONTROLLER", "StepConvert", 25600)
         StepsPerMMZ = GPPI("STAGE_CONTROLLER", "StepConvertZ", 25600)
         inMetric = GPPB("STAGE_CONTROLLER", "UseMetric", True)

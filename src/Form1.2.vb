@@ -111,6 +111,7 @@ Partial Public Class Form1
                         Else
                             returndata = System.Text.Encoding.ASCII.GetBytes("BAD")
                         End If
+                        stream.Write(returndata, 0, returndata.Length)
                     Next
                 End If
             Catch ex As System.Exception

@@ -57,6 +57,7 @@ Partial Public Class Form1
         DecimalPlacesNumbers.Value = configs.displayDigits
         setupDigitsFormat()
         If Not login(True) Then
+            logs.shutMeDown()
             Me.Close()
         Else
             hideControls()
@@ -69,7 +70,7 @@ Partial Public Class Form1
 
                     controller.setAsyncMode(True)
 
-                    UseMetricRadioButton.Checked = configs.inMetric
+                    UseStandardRadioButton.Checked = Not configs.inMetric
                     ' Stored speeds are in steps and are divided into display units. For example,
                     ' vm 4000 with a conversion factor of 400 shows 10.
                     StageMaxSpeedNumbers.Value = configs.vm / controller.getStepConversionFactor()

@@ -113,8 +113,8 @@ Partial Public Class Form1
     Public Sub setDisplay(useMetric As Boolean)
         If controller Is Nothing Then Exit Sub
         ' One switch raises CheckedChanged on both radio buttons. The second call returns here
-        ' because configs.inMetric already matches.
-        If (configs.inMetric And useMetric) Or (Not configs.inMetric And Not useMetric) Then Exit Sub
+        ' because the controller already uses the new unit.
+        If controller.useMetric = useMetric Then Exit Sub
         ' Both unit flags are updated before any box below is recomputed.
         controller.useMetric = useMetric
         configs.inMetric = useMetric
@@ -204,6 +204,10 @@ Partial Public Class Form1
     Private Sub PortTextBox_TextChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PortTextBox.TextChanged
         ' Stored on every keystroke; nothing here reopens the port.
         configs.comport = PortTextBox.Text
+    End Sub
+
+    Private Sub SavedProgramDirectoryTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SavedProgramDirectoryTextBox.TextChanged
+        configs.SavedProgramDirectory = SavedProgramDirectoryTextBox.Text
     End Sub
 
     Private Sub JoystickFastNumbers_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles JoystickFastNumbers.ValueChanged

@@ -7,4 +7,4 @@ dotnet build "$top/stubs/StageStandIn/StageStandIn.vbproj" -v q -nologo
 dotnet build "$top/tests/JalleTro.Tests/JalleTro.Tests.vbproj" -v q -nologo
 source "$top/stubs/serial-env.sh"
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-xvfb-run -a -s "-screen 0 1024x768x24" mono "$runner" "$top/tests/JalleTro.Tests/bin/Debug/net48/JalleTro.Tests.dll" -parallel none -noshadow "$@"
+timeout 1200 xvfb-run -a -s "-screen 0 1024x768x24" mono "$runner" "$top/tests/JalleTro.Tests/bin/Debug/net48/JalleTro.Tests.dll" -parallel none -noshadow "$@"

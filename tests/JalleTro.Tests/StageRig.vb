@@ -24,13 +24,14 @@ Public Class StageRig
         Return dir
     End Function
 
-    ''' <summary>ini: stage.ini's lines under [STAGE_CONTROLLER], after COMPORT and the stage's travel.</summary>
-    Public Sub New(Optional ByVal ini As String = "", Optional ByVal axes As String = "XY", Optional ByVal options As String = "homed")
+    ''' <summary>ini: stage.ini's lines under [STAGE_CONTROLLER], before COMPORT and the stage's travel (so they win);
+    ''' application: its lines under [APPLICATION].</summary>
+    Public Sub New(Optional ByVal ini As String = "", Optional ByVal axes As String = "XY", Optional ByVal options As String = "homed", Optional ByVal application As String = "")
         Folder = Path.Combine(Path.GetTempPath(), "stage-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
         Environment.CurrentDirectory = Folder
         Port = Path.Combine(Folder, "port")
-        File.WriteAllText("stage.ini", "[STAGE_CONTROLLER]" & vbLf & "COMPORT=" & Port & vbLf & "MaxX=2560000" & vbLf & "MaxY=2560000" & vbLf & ini & vbLf)
+        File.WriteAllText("stage.ini", "[STAGE_CONTROLLER]" & vbLf & ini & vbLf & "COMPORT=" & Port & vbLf & "MaxX=2560000" & vbLf & "MaxY=2560000" & vbLf & "[APPLICATION]" & vbLf & application & vbLf)
         socat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & Port & " pty,raw,echo=0,link=" & Port & ".drives") With {.UseShellExecute = False})
         WaitFor(Function() File.Exists(Port & ".drives"))
         Dim exe = Path.Combine(Top, "stubs/StageStandIn/bin/Debug/net48/StageStandIn.exe")
@@ -50,12 +51,18 @@ Public Class StageRig
 
     ''' <summary>Waits until the controller has sent everything and no drive moves.</summary>
     Public Sub Settle()
+        If Form.IsDisposed OrElse Form.controller Is Nothing Then Return
         WaitFor(Function() Not Form.controller.commandsPending() And Not Form.controller.IsMotorMoving("X"c) And Not Form.controller.IsMotorMoving("Y"c))
         Pump(300)
     End Sub
 
     Public Function Configs() As Configuration
-        Return CType(GetType(Form1).GetField("configs", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Form), Configuration)
+        Return CType(Field(Form, "configs"), Configuration)
+    End Function
+
+    ''' <summary>A private field of the program's own objects.</summary>
+    Public Shared Function Field(ByVal owner As Object, ByVal name As String) As Object
+        Return owner.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner)
     End Function
 
     ''' <summary>The stand-in's position counter of a drive, in steps.</summary>
@@ -66,6 +73,11 @@ Public Class StageRig
     Public Sub PressJoystickButton()
         standIn.StandardInput.WriteLine("B1")
         standIn.StandardInput.Flush()
+    End Sub
+
+    Public Sub KillStandIn()
+        standIn.Kill()
+        standIn.WaitForExit()
     End Sub
 
     Public Function Log() As String
@@ -97,9 +109,8 @@ Public Class StageRig
                 Form.Close()
             End Using
         End If
-        standIn.Kill()
+        If Not standIn.HasExited Then KillStandIn()
         socat.Kill()
-        standIn.WaitForExit()
         socat.WaitForExit()
     End Sub
 End Class
@@ -126,7 +137,7 @@ Public Class Dialogs
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.Visible AndAlso seen.Add(f) Then
+            If f.Visible AndAlso Not TypeOf f Is Form1 AndAlso seen.Add(f) Then
                 Shown.Add(f.Text & ": " & MessageText(f))
                 If answers.Count > 0 Then answers.Dequeue()(f)
             End If
@@ -152,6 +163,36 @@ Public Class Dialogs
     Public Shared Sub Ok(ByVal f As Form)
         Click(f, "OK")
     End Sub
+
+    ''' <summary>Types a new password twice on SetPasswordDialog and presses OK.</summary>
+    Public Shared Function NewPassword(ByVal first As String, ByVal second As String) As Action(Of Form)
+        Return Sub(f)
+                   f.Controls.Find("TextBox1", True)(0).Text = first
+                   f.Controls.Find("TextBox2", True)(0).Text = second
+                   Click(f, "OK")
+               End Sub
+    End Function
+
+    Public Shared Function Press(ByVal text As String) As Action(Of Form)
+        Return Sub(f) Click(f, text)
+    End Function
+
+    ''' <summary>Logs in on CheckPasswordDialog.</summary>
+    Public Shared Function Login(ByVal admin As Boolean, ByVal password As String) As Action(Of Form)
+        Return Sub(f)
+                   CType(f.Controls.Find(If(admin, "AdminRadioButton", "UserRadioButton"), True)(0), RadioButton).Checked = True
+                   f.Controls.Find("TextBox1", True)(0).Text = password
+                   Click(f, "OK")
+               End Sub
+    End Function
+
+    ''' <summary>Types a file name into Mono's file dialog and presses its Save or Open button.</summary>
+    Public Shared Function FileName(ByVal name As String, ByVal button As String) As Action(Of Form)
+        Return Sub(f)
+                   All(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = name
+                   Click(f, button)
+               End Sub
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         timer.Stop()

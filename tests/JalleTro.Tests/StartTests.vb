@@ -1,3 +1,6 @@
+Imports System.Reflection
+
+''' <summary>Jobs 1, 2 and 18: start and connect, log in and out, close.</summary>
 Public Class StartTests
     <Fact>
     Public Sub StartsOnTheStageGoesToZeroAndReadsOut()
@@ -7,6 +10,39 @@ Public Class StartTests
             Assert.Equal(25600, rig.Steps("Y"c))
             f.EnablePositionReadoutCheckBox.Checked = True
             StageRig.WaitFor(Function() f.XPositionMMLabel.Text = "0.000" And f.YPositionMMLabel.Text = "0.000")
+            Assert.Contains("Sent command: XN3=1200", rig.Log())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HomingThroughThePopupTakesTheTravelFromTheDrives()
+        Using rig As New StageRig("", "XY", "")
+            Dim f = rig.Start(AddressOf Dialogs.Ok)
+            Assert.Equal(2560000, rig.Configs().maxx)
+            Assert.Equal(2560000, rig.Configs().maxy)
+            Assert.Equal("1", f.controller.GetVariable("II", "Y"c))
+            Assert.Equal(0, rig.Steps("X"c))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub APortThatCannotBeOpenedShowsTheSelectorThenCloses()
+        Using rig As New StageRig("COMPORT=/nonexistent/port")
+            Dim shown As Dialogs = Nothing
+            Dim f = New Form1
+            rig.Form = f
+            Using d As New Dialogs(AddressOf Dialogs.Ok, Sub(selector)
+                                                             Dim combo = CType(selector.Controls.Find("RobotPortComboBox", True)(0), ComboBox)
+                                                             combo.SelectedIndex = 0
+                                                             Dialogs.Click(selector, "Save COM port setting")
+                                                             selector.Close()
+                                                         End Sub)
+                shown = d
+                f.Show()
+                StageRig.WaitFor(Function() f.IsDisposed)
+            End Using
+            Assert.Contains("Failed to start!", shown.Shown(0))
+            Assert.Contains("COMPORT= " & IO.Ports.SerialPort.GetPortNames()(0), File.ReadAllText("stage.ini"))
         End Using
     End Sub
 End Class
