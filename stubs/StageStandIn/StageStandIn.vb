@@ -3,7 +3,8 @@
 ' StageController2or3 sends, and is not the drives' own firmware.
 '   mono StageStandIn.exe PORT XY|XYZ [homed] [oldstyle]
 ' homed: the drives start with II=1 (no rehome asked); oldstyle: the drives have no I10.
-' A line "B1" on standard input presses the joystick button: the X drive prints {B1=1}.
+' A line "B1" on standard input presses the joystick button: the X drive prints {B1=1}; a line "unplug"
+' makes every drive stop answering, as with the cable pulled.
 Imports System.IO.Ports
 Imports System.Text
 Imports System.Text.RegularExpressions
@@ -17,6 +18,7 @@ Module StageStandIn
     Dim port As SerialPort
     Dim drives As New Dictionary(Of Char, Drive)
     Dim oldStyle As Boolean
+    Dim unplugged As Boolean
 
     Class Drive
         Public vars As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
@@ -125,7 +127,7 @@ Module StageStandIn
     End Class
 
     Sub Answer(ByVal line As String)
-        If line.Length < 2 OrElse Not drives.ContainsKey(Char.ToUpperInvariant(line(0))) Then Return
+        If unplugged OrElse line.Length < 2 OrElse Not drives.ContainsKey(Char.ToUpperInvariant(line(0))) Then Return
         ' A drive without I10 gives no answer at all to it.
         If oldStyle And line.ToUpperInvariant().Contains("I10") Then Return
         Dim output As String
@@ -148,6 +150,7 @@ Module StageStandIn
         Dim line As String = Console.ReadLine()
         While line IsNot Nothing
             If line.Trim().Equals("B1", StringComparison.OrdinalIgnoreCase) Then Send("{B1=1}" & vbCrLf)
+            If line.Trim().Equals("unplug", StringComparison.OrdinalIgnoreCase) Then unplugged = True
             line = Console.ReadLine()
         End While
     End Sub

@@ -1,14 +1,12 @@
 ''' <summary>Jobs 2 and 3: log in, roles, log out; changing the passwords.</summary>
 Public Class LoginTests
-    Private Const Passwords As String = "UserPassword=u" & vbLf & "AdminPassword=a"
-
     Private Shared Function Tabs(ByVal f As Form1) As IEnumerable(Of TabPage)
         Return f.TabControl1.TabPages.Cast(Of TabPage)
     End Function
 
     <Fact>
     Public Sub OnlyTheAdministratorSeesOptionsAndSpeedsAndLogOutAsksAgain()
-        Using rig As New StageRig("", "XY", "homed", Passwords)
+        Using rig As New StageRig("", "XY", "homed", StageRig.Admin)
             Dim f = rig.Start(Dialogs.Login(True, "a"))
             Assert.Contains(f.OptionsTabPage, Tabs(f))
             Assert.Contains(f.SpeedsTabPage, Tabs(f))
@@ -23,7 +21,7 @@ Public Class LoginTests
 
     <Fact>
     Public Sub SixWrongPasswordsEndTheProgram()
-        Using rig As New StageRig("", "XY", "homed", Passwords)
+        Using rig As New StageRig("", "XY", "homed", StageRig.Admin)
             Dim d As New Dialogs(Sub(login)
                                      For i As Integer = 1 To 6
                                          login.Controls.Find("TextBox1", True)(0).Text = "wrong"
@@ -40,7 +38,7 @@ Public Class LoginTests
 
     <Fact>
     Public Sub ExitProgramAtTheLoginEndsEveryThread()
-        Using rig As New StageRig("", "XY", "homed", Passwords)
+        Using rig As New StageRig("", "XY", "homed", StageRig.Admin)
             Dim f = rig.Start(Dialogs.Press("Exit Program"))
             StageRig.WaitFor(Function() f.IsDisposed)
             Assert.True(rig.Configs().shutdown)
@@ -50,10 +48,8 @@ Public Class LoginTests
 
     <Fact>
     Public Sub ChangedPasswordsAreSavedToStageIni()
-        Using rig As New StageRig("", "XY", "homed", Passwords)
-            Dim f = rig.Start(Dialogs.Login(True, "a"))
-            f.TabControl1.SelectedTab = f.OptionsTabPage
-            StageRig.Pump(200)
+        Using rig As New StageRig("", "XY", "homed", StageRig.Admin)
+            Dim f = rig.StartAdmin("OptionsTabPage")
             Using New Dialogs(Dialogs.NewPassword("n1", "n1"))
                 f.ChangeUserPasswordButton.PerformClick()
             End Using
@@ -71,10 +67,8 @@ Public Class LoginTests
 
     <Fact>
     Public Sub MismatchedPasswordsChangeNothing()
-        Using rig As New StageRig("", "XY", "homed", Passwords)
-            Dim f = rig.Start(Dialogs.Login(True, "a"))
-            f.TabControl1.SelectedTab = f.OptionsTabPage
-            StageRig.Pump(200)
+        Using rig As New StageRig("", "XY", "homed", StageRig.Admin)
+            Dim f = rig.StartAdmin("OptionsTabPage")
             Dim message As String = Nothing
             Dim stayedOpen As Boolean
             Using New Dialogs(Sub(d)

@@ -2,10 +2,8 @@
 Public Class OptionsTests
     <Fact>
     Public Sub OptionsAreSavedToStageIniAndReadBack()
-        Using rig As New StageRig("HomeX=25600", "XY", "homed", "AdminPassword=a" & vbLf & "UserPassword=u")
-            Dim f = rig.Start(Dialogs.Login(True, "a"))
-            f.TabControl1.SelectedTab = f.OptionsTabPage
-            StageRig.Pump(200)
+        Using rig As New StageRig("HomeX=25600", "XY", "homed", StageRig.Admin)
+            Dim f = rig.StartAdmin("OptionsTabPage")
             f.EnablePositionReadoutCheckBox.Checked = True
             f.UseStandardRadioButton.Checked = True
             f.DecimalPlacesNumbers.Value = 2

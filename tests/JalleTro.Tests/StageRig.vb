@@ -49,6 +49,16 @@ Public Class StageRig
         Return Form
     End Function
 
+    Public Const Admin As String = "UserPassword=u" & vbLf & "AdminPassword=a"
+
+    ''' <summary>Starts Form1 logged in as administrator (application:=Admin), showing the given tab.</summary>
+    Public Function StartAdmin(ByVal tab As String) As Form1
+        Start(Dialogs.Login(True, "a"))
+        Form.TabControl1.SelectedTab = Form.TabControl1.TabPages.Cast(Of TabPage).First(Function(p) p.Name = tab)
+        Pump(200)
+        Return Form
+    End Function
+
     ''' <summary>Waits until the controller has sent everything and no drive moves.</summary>
     Public Sub Settle()
         If Form.IsDisposed OrElse Form.controller Is Nothing Then Return
@@ -70,8 +80,9 @@ Public Class StageRig
         Return Long.Parse(Form.controller.GetVariable("P", drive))
     End Function
 
-    Public Sub PressJoystickButton()
-        standIn.StandardInput.WriteLine("B1")
+    ''' <summary>Types a line to the stand-in: B1 presses the joystick button, unplug silences the drives.</summary>
+    Public Sub TypeToStandIn(ByVal line As String)
+        standIn.StandardInput.WriteLine(line)
         standIn.StandardInput.Flush()
     End Sub
 
