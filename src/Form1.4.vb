@@ -67,8 +67,8 @@ Partial Public Class Form1
                 Else
                     MessageBox.Show("The filename you selected was not found.")
                 End If
-                ' The label keeps the leading backslash from the path.
-                CurrentProgramLabel.Text = "Current Program: " + filedialog.FileName.Substring(filedialog.FileName.LastIndexOf("\"))
+                ' The label keeps the leading path separator from the path.
+                CurrentProgramLabel.Text = "Current Program: " + filedialog.FileName.Substring(filedialog.FileName.LastIndexOf(Path.DirectorySeparatorChar))
                 configs.lastLoadedProgram = filedialog.FileName
                 configs.programWasModified = False
                 Return
@@ -477,7 +477,7 @@ Partial Public Class Form1
                         configs.programEndedTime = Now
                     End If
                     If Not configs.runningProgram Then
-                        If configs.AutoRunProgram And Not configs.moveLoadPositionAfterProgram Then
+                        If configs.AutoRunProgram And Not (configs.moveLoadPositionAfterProgram And configs.enableLoader) Then
                             If configs.programEndedTime.AddSeconds(configs.programEndedInterval) < Now Then
                                 ' BeginInvoke queues the start on the UI thread and returns at
                                 ' once, so this loop keeps running while the program starts.
