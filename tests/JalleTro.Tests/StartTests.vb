@@ -11,6 +11,8 @@ Public Class StartTests
             f.EnablePositionReadoutCheckBox.Checked = True
             StageRig.WaitFor(Function() f.XPositionMMLabel.Text = "0.000" And f.YPositionMMLabel.Text = "0.000")
             Assert.Contains("Sent command: XN3=1200", rig.Log())
+            Assert.False(f.SetZ0Button.Visible)
+            Assert.False(f.AddNewPointZTextBox.Visible)
         End Using
     End Sub
 
