@@ -1,0 +1,121 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Text
+
+''' <summary>Jobs 15 and 16: the loader link and the operator interface.</summary>
+Public Class LoaderTests
+    Private Const Straight As String = "HomeX=25600" & vbLf & "HomeY=25600" & vbLf & "InvertYWhenMoving=False" & vbLf
+
+    Private Shared Function Loader(ByVal port As Integer) As String
+        Return Straight & "ENABLE_LOADER=True" & vbLf & "IP_PORT_NUMBER=" & port & vbLf & "UDP_PORT_NUMBER=" & (port + 2) & vbLf & "LoadX=51200" & vbLf & "LoadY=76800"
+    End Function
+
+    Private Shared Sub AddPoint(ByVal f As Form1, ByVal x As String)
+        f.AddNewPointXTextBox.Text = x
+        f.AddNewPointYTextBox.Text = "1"
+        f.AddNewPointButton.PerformClick()
+    End Sub
+
+    ''' <summary>Sends a command as the loader does and waits for the answer, keeping the window running.</summary>
+    Private Shared Function Ask(ByVal stream As NetworkStream, ByVal command As String) As String
+        Dim bytes = Encoding.ASCII.GetBytes(command)
+        stream.Write(bytes, 0, bytes.Length)
+        StageRig.WaitFor(Function() stream.DataAvailable)
+        Dim answer(15) As Byte
+        Return Encoding.ASCII.GetString(answer, 0, stream.Read(answer, 0, answer.Length))
+    End Function
+
+    <Fact>
+    Public Sub TheLoaderIsAnsweredPerCommandAndToldWhenTheLoadPositionIsReached()
+        Dim port = New Random().Next(20000, 40000)
+        Using rig As New StageRig(Loader(port) & vbLf & "START_ON_LOAD=True"), done As New UdpClient(port + 2)
+            Dim f = rig.Start()
+            AddPoint(f, "1")
+            Dim client As New TcpClient()
+            StageRig.WaitFor(Function()
+                                 Try
+                                     client.Connect(IPAddress.Loopback, port)
+                                 Catch ex As SocketException
+                                 End Try
+                                 Return client.Connected
+                             End Function)
+            Dim stream = client.GetStream()
+            Assert.Equal("GOOD", Ask(stream, "LOCK"))
+            StageRig.WaitFor(Function() Not f.go0Button.Enabled And Not f.gox0.Enabled)
+            Assert.Equal("BAD", Ask(stream, "FOO"))
+            Assert.Equal("GOOD", Ask(stream, "UNLOCK"))
+            StageRig.WaitFor(Function() f.go0Button.Enabled)
+            Assert.Equal("GOOD", Ask(stream, "GOHOME"))
+            StageRig.WaitFor(Function() rig.Configs().runningProgram)
+            rig.Settle()
+            Assert.Equal(51200, rig.Steps("X"c))
+            Assert.Equal("GOOD", Ask(stream, "DEMO"))
+            f.StopButton.PerformClick()
+            Assert.Equal("GOOD", Ask(stream, "LOAD"))
+            done.Client.ReceiveTimeout = 5000
+            Dim from As IPEndPoint = Nothing
+            Assert.Equal("DONE", Encoding.ASCII.GetString(done.Receive(from)))
+            rig.Settle()
+            Assert.Equal({51200L, 76800L}, {rig.Steps("X"c), rig.Steps("Y"c)})
+            Assert.True(rig.Configs().locked)
+            client.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheLoadPositionIsSetGoneToAndReachedAfterTheProgram()
+        Dim port = New Random().Next(20000, 40000)
+        Using rig As New StageRig(Loader(port), "XY", "homed", StageRig.Admin), done As New UdpClient(port + 2)
+            Dim f = rig.StartAdmin("OptionsTabPage")
+            Assert.True(f.MoveLoadPositionAfterProgram.Checked)
+            Assert.False(f.AutoRunProgramCheckBox.Enabled)
+            f.controller.movePoint(128000, 102400)
+            rig.Settle()
+            Using New Dialogs(Dialogs.Press("Yes"))
+                f.SetLoadPositionButton.PerformClick()
+            End Using
+            Assert.Equal({128000, 102400}, {rig.Configs().loadPositionX, rig.Configs().loadPositionY})
+            f.TabControl1.SelectedTab = f.MoveTabPage
+            AddPoint(f, "1")
+            f.RunProgramButton.PerformClick()
+            rig.Settle()
+            Assert.Equal(51200, rig.Steps("X"c))
+            f.NextButton.PerformClick()
+            rig.Settle()
+            Assert.Equal({128000L, 102400L}, {rig.Steps("X"c), rig.Steps("Y"c)})
+            done.Client.ReceiveTimeout = 5000
+            Dim from As IPEndPoint = Nothing
+            Assert.Equal("DONE", Encoding.ASCII.GetString(done.Receive(from)))
+            f.controller.movePoint(0, 0)
+            f.GoLoadPositionButton.PerformClick()
+            rig.Settle()
+            Assert.Equal(128000, rig.Steps("X"c))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheOperatorWindowRunsAndStopsTheProgramWhileTheMainWindowIsHidden()
+        Using rig As New StageRig(Straight & "ENABLE_OPERATOR_INTERFACE=True" & vbLf & "AutoMoveNextPosition=True" & vbLf & "AutoMoveNextPositionInterval=1")
+            Dim f = rig.Start()
+            AddPoint(f, "1")
+            AddPoint(f, "2")
+            Dim seen As New List(Of String)
+            Using New Dialogs(Sub(oi)
+                                  seen.Add("main visible: " & f.Visible)
+                                  rig.Configs().locked = True
+                                  Dialogs.Click(oi, "Run Program")
+                                  seen.Add("locked runs: " & rig.Configs().runningProgram)
+                                  rig.Configs().locked = False
+                                  Dialogs.Click(oi, "Run Program")
+                                  StageRig.WaitFor(Function() rig.Steps("X"c) = 76800)
+                                  Dialogs.Click(oi, "Stop")
+                                  seen.Add("P1 after stop: " & f.controller.GetVariable("P1", "X"c))
+                                  Dialogs.Click(oi, "Close")
+                              End Sub)
+                f.LaunchOperatorInterfaceButton.PerformClick()
+            End Using
+            Assert.Equal({"main visible: False", "locked runs: False", "P1 after stop: 0"}, seen)
+            Assert.True(f.Visible)
+        End Using
+    End Sub
+End Class
