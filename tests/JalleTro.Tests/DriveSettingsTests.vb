@@ -97,15 +97,13 @@ Public Class DriveSettingsTests
 
     <Fact>
     Public Sub AThreeAxisStageShowsAndMovesZ()
-        Using rig As New StageRig("HomeX=25600" & vbLf & "HomeY=25600" & vbLf & "InvertYWhenMoving=False" & vbLf & "UseZToMove=True" & vbLf & "MoveZUp=True" & vbLf & "MoveZUpDistance=12800", "XYZ")
+        Using rig As New StageRig(StageRig.Straight & "UseZToMove=True" & vbLf & "MoveZUp=True" & vbLf & "MoveZUpDistance=12800", "XYZ")
             Dim f = rig.Start()
             Assert.True(rig.Configs().stageHasZ)
             Assert.True(f.SetZ0Button.Visible)
             Assert.True(f.AddNewPointZTextBox.Visible)
-            f.AddNewPointXTextBox.Text = "1"
-            f.AddNewPointYTextBox.Text = "1"
             f.AddNewPointZTextBox.Text = "-1"
-            f.AddNewPointButton.PerformClick()
+            StageRig.AddPoint(f, "1", "1")
             f.PointsListBox.SelectedIndex = 0
             f.NextRecordedButton.PerformClick()
             rig.Settle()

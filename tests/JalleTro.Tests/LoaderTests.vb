@@ -4,17 +4,9 @@ Imports System.Text
 
 ''' <summary>Jobs 15 and 16: the loader link and the operator interface.</summary>
 Public Class LoaderTests
-    Private Const Straight As String = "HomeX=25600" & vbLf & "HomeY=25600" & vbLf & "InvertYWhenMoving=False" & vbLf
-
     Private Shared Function Loader(ByVal port As Integer) As String
-        Return Straight & "ENABLE_LOADER=True" & vbLf & "IP_PORT_NUMBER=" & port & vbLf & "UDP_PORT_NUMBER=" & (port + 2) & vbLf & "LoadX=51200" & vbLf & "LoadY=76800"
+        Return StageRig.Straight & "ENABLE_LOADER=True" & vbLf & "IP_PORT_NUMBER=" & port & vbLf & "UDP_PORT_NUMBER=" & (port + 2) & vbLf & "LoadX=51200" & vbLf & "LoadY=76800"
     End Function
-
-    Private Shared Sub AddPoint(ByVal f As Form1, ByVal x As String)
-        f.AddNewPointXTextBox.Text = x
-        f.AddNewPointYTextBox.Text = "1"
-        f.AddNewPointButton.PerformClick()
-    End Sub
 
     ''' <summary>Sends a command as the loader does and waits for the answer, keeping the window running.</summary>
     Private Shared Function Ask(ByVal stream As NetworkStream, ByVal command As String) As String
@@ -30,7 +22,7 @@ Public Class LoaderTests
         Dim port = New Random().Next(20000, 40000)
         Using rig As New StageRig(Loader(port) & vbLf & "START_ON_LOAD=True"), done As New UdpClient(port + 2)
             Dim f = rig.Start()
-            AddPoint(f, "1")
+            StageRig.AddPoint(f, "1", "1")
             Dim client As New TcpClient()
             StageRig.WaitFor(Function()
                                  Try
@@ -76,7 +68,7 @@ Public Class LoaderTests
             End Using
             Assert.Equal({128000, 102400}, {rig.Configs().loadPositionX, rig.Configs().loadPositionY})
             f.TabControl1.SelectedTab = f.MoveTabPage
-            AddPoint(f, "1")
+            StageRig.AddPoint(f, "1", "1")
             f.RunProgramButton.PerformClick()
             rig.Settle()
             Assert.Equal(51200, rig.Steps("X"c))
@@ -95,10 +87,10 @@ Public Class LoaderTests
 
     <Fact>
     Public Sub TheOperatorWindowRunsAndStopsTheProgramWhileTheMainWindowIsHidden()
-        Using rig As New StageRig(Straight & "ENABLE_OPERATOR_INTERFACE=True" & vbLf & "AutoMoveNextPosition=True" & vbLf & "AutoMoveNextPositionInterval=1")
+        Using rig As New StageRig(StageRig.Straight & "ENABLE_OPERATOR_INTERFACE=True" & vbLf & "AutoMoveNextPosition=True" & vbLf & "AutoMoveNextPositionInterval=1")
             Dim f = rig.Start()
-            AddPoint(f, "1")
-            AddPoint(f, "2")
+            StageRig.AddPoint(f, "1", "1")
+            StageRig.AddPoint(f, "2", "1")
             Dim seen As New List(Of String)
             Using New Dialogs(Sub(oi)
                                   seen.Add("main visible: " & f.Visible)

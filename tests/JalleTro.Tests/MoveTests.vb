@@ -2,26 +2,21 @@
 Public Class MoveTests
     Private Const Centre As String = "HomeX=1280000" & vbLf & "HomeY=1280000"
 
-    Private Shared Sub Click(ByVal rig As StageRig, ByVal button As Button)
-        button.PerformClick()
-        rig.Settle()
-    End Sub
-
     <Fact>
     Public Sub JogButtonsMoveByTheJogDistanceFollowingInvertAndUnit()
         Using rig As New StageRig(Centre)
             Dim f = rig.Start()
             f.JogNumbers.Value = 1
-            Click(rig, f.gox0)
+            rig.Click(f.gox0)
             Assert.Equal(1280000 + 25600, rig.Steps("X"c))
             ' Y is inverted by default, so Jog Y + moves the drive down.
-            Click(rig, f.goy0)
+            rig.Click(f.goy0)
             Assert.Equal(1280000 - 25600, rig.Steps("Y"c))
             f.UseStandardRadioButton.Checked = True
-            Click(rig, f.gox1)
+            rig.Click(f.gox1)
             Assert.Equal(1280000 + 25600 - 650240, rig.Steps("X"c))
             f.InvertYWhenMovingCheckBox.Checked = False
-            Click(rig, f.goy1)
+            rig.Click(f.goy1)
             Assert.Equal(1280000 - 25600 - 650240, rig.Steps("Y"c))
         End Using
     End Sub
@@ -46,19 +41,17 @@ Public Class MoveTests
     Public Sub ZeroIsSetGoneToAndCentredAndThePointsAreCheckedAgainstIt()
         Using rig As New StageRig()
             Dim f = rig.Start()
-            f.AddNewPointXTextBox.Text = "-1"
-            f.AddNewPointYTextBox.Text = "0"
-            f.AddNewPointButton.PerformClick()
+            StageRig.AddPoint(f, "-1", "0")
             Assert.EndsWith("-INVALID-", CStr(f.PointsListBox.Items(0)))
             f.JogNumbers.Value = 2
-            Click(rig, f.gox0)
-            Click(rig, f.set0Button)
+            rig.Click(f.gox0)
+            rig.Click(f.set0Button)
             Assert.Equal(51200, rig.Configs().offsetx)
             Assert.DoesNotContain("-INVALID-", CStr(f.PointsListBox.Items(0)))
-            Click(rig, f.gox0)
-            Click(rig, f.go0Button)
+            rig.Click(f.gox0)
+            rig.Click(f.go0Button)
             Assert.Equal(51200, rig.Steps("X"c))
-            Click(rig, f.Reset0ToCenterButton)
+            rig.Click(f.Reset0ToCenterButton)
             Assert.Equal(1280000, rig.Configs().offsetx)
             Assert.Equal(1280000, rig.Configs().offsety)
         End Using
@@ -72,7 +65,7 @@ Public Class MoveTests
             f.controller.addsleep(3000)
             f.controller.movePoint(51200, 51200)
             StageRig.Pump(300)
-            Click(rig, f.StopButton)
+            rig.Click(f.StopButton)
             StageRig.Pump(3000)
             Assert.False(f.AutoRunProgramCheckBox.Checked)
             Assert.False(f.controller.commandsPending())
@@ -86,7 +79,7 @@ Public Class MoveTests
         Using rig As New StageRig("", "XY", "homed", StageRig.Admin)
             Dim f = rig.StartAdmin("OptionsTabPage")
             rig.Configs().maxx = 0
-            Click(rig, f.RehomeStageButton)
+            rig.Click(f.RehomeStageButton)
             Assert.Equal(2560000, rig.Configs().maxx)
             Assert.Equal(2560000, rig.Steps("X"c))
             Assert.True(f.gox0.Enabled)
@@ -98,7 +91,7 @@ Public Class MoveTests
         Using rig As New StageRig()
             Dim f = rig.Start()
             f.JogNumbers.Value = 1
-            Click(rig, f.gox0)
+            rig.Click(f.gox0)
             Dim log = File.ReadAllText(DateTime.Now.ToString("yyyy_MM_dd") & "_StageLogs.txt")
             Assert.Contains("Sent command: XMR 25600", rig.Log())
             Assert.Contains("Received response: XMR 25600", log)

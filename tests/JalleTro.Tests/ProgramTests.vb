@@ -2,12 +2,6 @@
 Public Class ProgramTests
     Private Const Zero As String = "HomeX=25600" & vbLf & "HomeY=25600"
 
-    Private Shared Sub Add(ByVal f As Form1, ByVal x As String, ByVal y As String, Optional ByVal insert As Boolean = False)
-        f.AddNewPointXTextBox.Text = x
-        f.AddNewPointYTextBox.Text = y
-        If insert Then f.InsertNewPointButton.PerformClick() Else f.AddNewPointButton.PerformClick()
-    End Sub
-
     Private Shared Function Points(ByVal rig As StageRig) As String
         Return String.Join(" | ", rig.Configs().pointsinsteps.Cast(Of String))
     End Function
@@ -16,10 +10,10 @@ Public Class ProgramTests
     Public Sub ThePointProgramIsEdited()
         Using rig As New StageRig(Zero)
             Dim f = rig.Start()
-            Add(f, "1", "2")
-            Add(f, "3", "4")
+            StageRig.AddPoint(f, "1", "2")
+            StageRig.AddPoint(f, "3", "4")
             f.PointsListBox.SelectedIndex = 0
-            Add(f, "5", "0", True)
+            StageRig.AddPoint(f, "5", "0", True)
             Assert.Equal("25600, 51200 | 128000, 0 | 76800, 102400", Points(rig))
             f.PointsListBox.SelectedIndex = 2
             f.EditXPosTextBox.Text = "6"
@@ -36,7 +30,7 @@ Public Class ProgramTests
             f.RecordButton.PerformClick()
             Assert.Equal("25600, 51200 | 0, 0 | 128000, 0", Points(rig))
             ' 100 mm from a zero 1 mm off the lower switch is past the travel.
-            Add(f, "100", "0")
+            StageRig.AddPoint(f, "100", "0")
             Assert.EndsWith("-INVALID-", CStr(f.PointsListBox.Items(3)))
             Assert.Equal("<1> X: 0.000" & vbTab & " Y: 0.000", CStr(f.PointsListBox.Items(1)))
             f.NumberToScrollToNumbers.Value = 3
@@ -51,17 +45,17 @@ Public Class ProgramTests
     Public Sub ABadOrOutOfRangeEntryTurnsItsBoxRedAndAddsNothing()
         Using rig As New StageRig(Zero)
             Dim f = rig.Start()
-            Add(f, "abc", "1")
+            StageRig.AddPoint(f, "abc", "1")
             Assert.Equal(Color.Red, f.AddNewPointXTextBox.BackColor)
             Assert.Equal(Color.White, f.AddNewPointYTextBox.BackColor)
-            Add(f, "309.9", "310", True)
+            StageRig.AddPoint(f, "309.9", "310", True)
             Assert.Equal(Color.White, f.AddNewPointXTextBox.BackColor)
             Assert.Equal(Color.Red, f.AddNewPointYTextBox.BackColor)
-            Add(f, "-310", "x")
+            StageRig.AddPoint(f, "-310", "x")
             Assert.Equal(Color.Red, f.AddNewPointXTextBox.BackColor)
             Assert.Equal(Color.Red, f.AddNewPointYTextBox.BackColor)
             Assert.Equal(0, rig.Configs().pointsinsteps.Count)
-            Add(f, "-309.9", "0")
+            StageRig.AddPoint(f, "-309.9", "0")
             f.PointsListBox.SelectedIndex = 0
             f.EditXPosTextBox.Text = "310"
             f.EditSelectedPositionButton.PerformClick()
@@ -74,8 +68,8 @@ Public Class ProgramTests
     Public Sub TheProgramIsSavedToItsFileAndLoadedBack()
         Using rig As New StageRig(Zero)
             Dim f = rig.Start()
-            Add(f, "1", "2")
-            Add(f, "3.5", "4")
+            StageRig.AddPoint(f, "1", "2")
+            StageRig.AddPoint(f, "3.5", "4")
             StageRig.Pump(600)
             Using New Dialogs(Dialogs.FileName(Path.Combine(rig.Folder, "program"), "Save"))
                 f.SavePointsButton.PerformClick()

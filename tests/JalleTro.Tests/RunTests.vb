@@ -2,61 +2,52 @@ Imports System.Reflection
 
 ''' <summary>Job 11: running the point program.</summary>
 Public Class RunTests
-    Private Const Straight As String = "HomeX=25600" & vbLf & "HomeY=25600" & vbLf & "InvertYWhenMoving=False"
-
     ''' <summary>Starts Form1 and adds a point at each X in mm, Y 1 mm; the stage's zero is 25600 steps along.</summary>
     Private Shared Function Program(ByVal rig As StageRig, ByVal start As Func(Of Form1), ParamArray xs As String()) As Form1
         Dim f = start()
         For Each x In xs
-            f.AddNewPointXTextBox.Text = x
-            f.AddNewPointYTextBox.Text = "1"
-            f.AddNewPointButton.PerformClick()
+            StageRig.AddPoint(f, x, "1")
         Next
         Return f
     End Function
 
-    Private Shared Sub Click(ByVal rig As StageRig, ByVal button As Button)
-        button.PerformClick()
-        rig.Settle()
-    End Sub
-
     <Fact>
     Public Sub TheProgramRunsStepsStopsAndResets()
-        Using rig As New StageRig(Straight)
+        Using rig As New StageRig(StageRig.Straight)
             Dim f = Program(rig, AddressOf rig.Start, "1", "2", "3")
             f.PointsListBox.SelectedIndex = 1
-            Click(rig, f.NextRecordedButton)
+            rig.Click(f.NextRecordedButton)
             Assert.Equal(76800, rig.Steps("X"c))
             Assert.Equal(51200, rig.Steps("Y"c))
             f.PointsListBox.SelectedIndex = 2
             GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PointsListBox, {EventArgs.Empty})
             rig.Settle()
             Assert.Equal(102400, rig.Steps("X"c))
-            Click(rig, f.RunProgramButton)
+            rig.Click(f.RunProgramButton)
             Assert.Equal(51200, rig.Steps("X"c))
             Assert.True(rig.Configs().runningProgram)
             Assert.False(f.AddNewPointButton.Enabled)
-            Click(rig, f.NextButton)
+            rig.Click(f.NextButton)
             Assert.Equal(76800, rig.Steps("X"c))
-            Click(rig, f.CancelProgramButton)
+            rig.Click(f.CancelProgramButton)
             Assert.False(rig.Configs().runningProgram)
-            Click(rig, f.RunProgramFromMiddle)
+            rig.Click(f.RunProgramFromMiddle)
             Assert.Equal(76800, rig.Steps("X"c))
-            Click(rig, f.NextButton)
-            Click(rig, f.NextButton)
+            rig.Click(f.NextButton)
+            rig.Click(f.NextButton)
             Assert.Equal(102400, rig.Steps("X"c))
             Assert.False(rig.Configs().runningProgram)
-            Click(rig, f.ResetButton)
+            rig.Click(f.ResetButton)
             Assert.Equal(0, f.PointsListBox.SelectedIndex)
         End Using
     End Sub
 
     <Fact>
     Public Sub AProgramWithInvalidPointsRefusesToRun()
-        Using rig As New StageRig(Straight)
+        Using rig As New StageRig(StageRig.Straight)
             Dim f = Program(rig, AddressOf rig.Start, "1", "200")
             Dim d As New Dialogs(AddressOf Dialogs.Ok)
-            Click(rig, f.RunProgramButton)
+            rig.Click(f.RunProgramButton)
             d.Dispose()
             Assert.Contains("Can't run program as it contains invalid points.", d.Shown.Single())
             Assert.False(rig.Configs().runningProgram)
@@ -66,25 +57,25 @@ Public Class RunTests
 
     <Fact>
     Public Sub ReHomeWhenTheProgramRunsHomesBeforeTheFirstPoint()
-        Using rig As New StageRig(Straight, "XY", "homed", StageRig.Admin)
+        Using rig As New StageRig(StageRig.Straight, "XY", "homed", StageRig.Admin)
             Dim f = Program(rig, Function()
                                      Dim admin = rig.StartAdmin("OptionsTabPage")
                                      admin.RehomeOnProgramRunCheckBox.Checked = True
                                      admin.TabControl1.SelectedTab = admin.MoveTabPage
                                      Return admin
                                  End Function, "1")
-            rig.Configs().maxx = 0
-            Click(rig, f.RunProgramButton)
-            Assert.Equal(2560000, rig.Configs().maxx)
+            Assert.DoesNotContain("Sent command: XSL -", rig.Log())
+            rig.Click(f.RunProgramButton)
+            Assert.Contains("Sent command: XSL -600000", rig.Log())
             Assert.Equal(51200, rig.Steps("X"c))
         End Using
     End Sub
 
     <Fact>
     Public Sub TheProgramMovesOnAndRestartsByItselfAfterTheirIntervals()
-        Using rig As New StageRig(Straight & vbLf & "AutoMoveNextPosition=True" & vbLf & "AutoMoveNextPositionInterval=1" & vbLf & "AutoRunProgramInterval=1")
+        Using rig As New StageRig(StageRig.Straight & "AutoMoveNextPosition=True" & vbLf & "AutoMoveNextPositionInterval=1" & vbLf & "AutoRunProgramInterval=1")
             Dim f = Program(rig, AddressOf rig.Start, "1", "2")
-            Click(rig, f.RunProgramButton)
+            rig.Click(f.RunProgramButton)
             StageRig.WaitFor(Function() rig.Steps("X"c) = 76800)
             StageRig.WaitFor(Function() Not rig.Configs().runningProgram)
             f.AutoRunProgramCheckBox.Checked = True
@@ -97,7 +88,7 @@ Public Class RunTests
 
     <Fact>
     Public Sub TheJoystickButtonStartsTheProgramThenMovesItOn()
-        Using rig As New StageRig(Straight)
+        Using rig As New StageRig(StageRig.Straight)
             Dim f = Program(rig, AddressOf rig.Start, "1", "2")
             rig.TypeToStandIn("B1")
             StageRig.WaitFor(Function() rig.Configs().runningProgram)

@@ -49,6 +49,9 @@ Public Class StageRig
         Return Form
     End Function
 
+    ''' <summary>The zero 1 mm from both lower switches, and Y not inverted, so points in mm map straight to steps.</summary>
+    Public Const Straight As String = "HomeX=25600" & vbLf & "HomeY=25600" & vbLf & "InvertYWhenMoving=False" & vbLf
+
     Public Const Admin As String = "UserPassword=u" & vbLf & "AdminPassword=a"
 
     ''' <summary>Starts Form1 logged in as administrator (application:=Admin), showing the given tab.</summary>
@@ -67,6 +70,19 @@ Public Class StageRig
         Dim drives = If(Configs().stageHasZ, "XYZ", "XY")
         WaitFor(Function() drives.All(Function(d) CType(queues(d), Queue).Count = 0 AndAlso Not Form.controller.IsMotorMoving(d)))
         Pump(300)
+    End Sub
+
+    ''' <summary>Clicks a button of the main window and waits for the stage to settle.</summary>
+    Public Sub Click(ByVal button As Button)
+        button.PerformClick()
+        Settle()
+    End Sub
+
+    ''' <summary>Types a point into the New Point boxes and presses Add New (or Insert New).</summary>
+    Public Shared Sub AddPoint(ByVal f As Form1, ByVal x As String, ByVal y As String, Optional ByVal insert As Boolean = False)
+        f.AddNewPointXTextBox.Text = x
+        f.AddNewPointYTextBox.Text = y
+        If insert Then f.InsertNewPointButton.PerformClick() Else f.AddNewPointButton.PerformClick()
     End Sub
 
     Public Function Configs() As Configuration
