@@ -31,11 +31,13 @@ Public Class StartTests
     Public Sub APortThatCannotBeOpenedShowsTheSelectorThenCloses()
         Using rig As New StageRig("COMPORT=/nonexistent/port")
             Dim shown As Dialogs = Nothing
+            Dim listed As String() = Nothing
             Dim f = New Form1
             rig.Form = f
             Using d As New Dialogs(AddressOf Dialogs.Ok, Sub(selector)
                                                              Dim combo = CType(selector.Controls.Find("RobotPortComboBox", True)(0), ComboBox)
-                                                             combo.SelectedIndex = 0
+                                                             listed = combo.Items.Cast(Of String).ToArray()
+                                                             If combo.Items.Count > 0 Then combo.SelectedIndex = 0
                                                              Dialogs.Click(selector, "Save COM port setting")
                                                              selector.Close()
                                                          End Sub)
@@ -44,7 +46,8 @@ Public Class StartTests
                 StageRig.WaitFor(Function() f.IsDisposed)
             End Using
             Assert.Contains("Failed to start!", shown.Shown(0))
-            Assert.Contains("COMPORT= " & IO.Ports.SerialPort.GetPortNames()(0), File.ReadAllText("stage.ini"))
+            Assert.Equal(IO.Ports.SerialPort.GetPortNames(), listed)
+            Assert.Contains("COMPORT= " & If(IO.Ports.SerialPort.GetPortNames().FirstOrDefault(), "/nonexistent/port"), File.ReadAllText("stage.ini"))
         End Using
     End Sub
 End Class
