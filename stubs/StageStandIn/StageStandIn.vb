@@ -127,12 +127,13 @@ Module StageStandIn
     End Class
 
     Sub Answer(ByVal line As String)
-        If unplugged OrElse line.Length < 2 OrElse Not drives.ContainsKey(Char.ToUpperInvariant(line(0))) Then Return
+        Dim drive As Drive = Nothing
+        If unplugged OrElse line.Length < 2 OrElse Not drives.TryGetValue(Char.ToUpperInvariant(line(0)), drive) Then Return
         ' A drive without I10 gives no answer at all to it.
         If oldStyle And line.ToUpperInvariant().Contains("I10") Then Return
         Dim output As String
         Try
-            output = drives(Char.ToUpperInvariant(line(0))).Execute(line.Substring(1))
+            output = drive.Execute(line.Substring(1))
         Catch ex As Exception
             output = Nothing
         End Try

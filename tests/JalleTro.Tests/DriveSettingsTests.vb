@@ -82,7 +82,7 @@ Public Class DriveSettingsTests
             End Using
             rig.Settle()
             Assert.Equal({"1250000", CStr(DriveVariables.getDescription("VM")), CStr(DriveVariables.getLongDescription("VM")), "29"}, shown)
-            Assert.Equal({"XVM=300000"}, Sent(rig).Skip(before).Select(Function(l) l.Substring(l.IndexOf(": ") + 16).Trim()).Where(Function(l) l <> "").ToArray())
+            Assert.Equal({"XVM=300000"}, Sent(rig).Skip(before).Select(Function(l) l.Substring(l.IndexOf("Sent command: ") + 14).Trim()).Where(Function(l) l <> "").ToArray())
             Assert.Equal("300000", f.controller.GetVariable("VM", "X"c))
             Using New Dialogs(Sub(setup)
                                   Grid(setup, "VariablesDataGrid").Rows(0).Cells(2).Value = "1"
