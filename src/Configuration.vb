@@ -164,22 +164,22 @@ Public Class Configuration
     End Function
 
     Public Sub RPPS(ByVal lpApplicationName As String, ByVal lpKeyName As String)
-        Dim lines As ArrayList = getlines()
-        Dim iName As Boolean = False
-        ' The same section scan as GPPS: a match is searched only between the wanted header
-        ' and the next one.
-        For iLine As Integer = 0 To lines.Count - 1
-            If lines(iLine).StartsWith("[") Then
-                If Not iName Then
-                    If String.Equals(lines(iLine), "[" & lpApplicationName & "]", System.StringComparison.CurrentCultureIgnoreCase) Then
-                        iName = True
+        SyncLock FileWritingLock
+            Dim lines As ArrayList = getlines()
+            Dim iName As Boolean = False
+            ' The same section scan as GPPS: a match is searched only between the wanted header
+            ' and the next one.
+            For iLine As Integer = 0 To lines.Count - 1
+                If lines(iLine).StartsWith("[") Then
+                    If Not iName Then
+                        If String.Equals(lines(iLine), "[" & lpApplicationName & "]", System.StringComparison.CurrentCultureIgnoreCase) Then
+                            iName = True
+                        End If
+                    Else
+                        Exit Sub
                     End If
-                Else
-                    Exit Sub
-                End If
-            ElseIf iName Then
+                ElseIf iName Then
 
-                SyncLock FileWritingLock
                     If lines(iLine).StartsWith(lpKeyName & "=", StringComparison.CurrentCultureIgnoreCase) Then
                         ' Only the first matching key in the section is removed. The file is
                         ' saved only when a key is found, so a missing section or key leaves
@@ -188,50 +188,50 @@ Public Class Configuration
                         SaveFile(lines)
                         Exit Sub
                     End If
-                End SyncLock
 
-            End If
-        Next
+                End If
+            Next
+        End SyncLock
     End Sub
 
     Public Sub WPPS(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpstring As String, Optional ByVal writeOnlyIfKeyNotThere As Boolean = False)
-        Dim lines As ArrayList = getlines()
-        ' The key is written as "key= value". GPPS trims the space away, so the value reads
-        ' back unchanged.
-        Dim writeString As String = lpKeyName & "= " & lpstring
-        Dim NameSection As Boolean = True
-        Dim writeLine As Boolean = True
-        For iLine As Integer = 0 To lines.Count - 1
-
-            If lines(iLine).StartsWith("[") Then                     ' a new section
-                If NameSection Then                                 ' Check if we are already looking at the desired section
-                    If String.Equals(lines(iLine), "[" & lpApplicationName & "]", System.StringComparison.CurrentCultureIgnoreCase) Then 'Its the desired section
-                        NameSection = False
-                    End If
-                Else
-                    ' The wanted section ended without the key. Inserting before the next
-                    ' header keeps the new key inside its own section.
-                    SyncLock lines
-                        lines.Insert(iLine, writeString)
-                    End SyncLock
-                    writeLine = False
-                    Exit For
-                End If
-            ElseIf Not NameSection Then                             ' a real line
-                If lines(iLine).StartsWith(lpKeyName & "=", StringComparison.CurrentCultureIgnoreCase) Then   ' the actual key
-                    ' With writeOnlyIfKeyNotThere, an existing value is left as it is and only
-                    ' a missing key is added.
-                    If Not writeOnlyIfKeyNotThere Then
-                        lines(iLine) = writeString                    ' change the line to show the new line
-                    End If
-                    writeLine = False
-                    Exit For
-                End If
-            End If
-        Next
-
-
         SyncLock FileWritingLock
+            Dim lines As ArrayList = getlines()
+            ' The key is written as "key= value". GPPS trims the space away, so the value reads
+            ' back unchanged.
+            Dim writeString As String = lpKeyName & "= " & lpstring
+            Dim NameSection As Boolean = True
+            Dim writeLine As Boolean = True
+            For iLine As Integer = 0 To lines.Count - 1
+
+                If lines(iLine).StartsWith("[") Then                     ' a new section
+                    If NameSection Then                                 ' Check if we are already looking at the desired section
+                        If String.Equals(lines(iLine), "[" & lpApplicationName & "]", System.StringComparison.CurrentCultureIgnoreCase) Then 'Its the desired section
+                            NameSection = False
+                        End If
+                    Else
+                        ' The wanted section ended without the key. Inserting before the next
+                        ' header keeps the new key inside its own section.
+                        SyncLock lines
+                            lines.Insert(iLine, writeString)
+                        End SyncLock
+                        writeLine = False
+                        Exit For
+                    End If
+                ElseIf Not NameSection Then                             ' a real line
+                    If lines(iLine).StartsWith(lpKeyName & "=", StringComparison.CurrentCultureIgnoreCase) Then   ' the actual key
+                        ' With writeOnlyIfKeyNotThere, an existing value is left as it is and only
+                        ' a missing key is added.
+                        If Not writeOnlyIfKeyNotThere Then
+                            lines(iLine) = writeString                    ' change the line to show the new line
+                        End If
+                        writeLine = False
+                        Exit For
+                    End If
+                End If
+            Next
+
+
             ' NameSection is still True only if the header was never seen. A new section is
             ' then appended at the end with the key after it. If the section was the last one
             ' in the file, only the key line is appended.
@@ -255,7 +255,7 @@ Public Class Configuration
             Try
                 ' FileMode.Open throws if the file is missing. The outer Catch turns that into
                 ' an empty list, so every read returns its default and the first write creates
-                ' the file.
+                ' the file. Any other failure is thrown to the caller.
                 Dim sr As New StreamReader(New FileStream(configFileName, FileMode.Open))
                 Dim sLine As String
                 Try
@@ -268,10 +268,14 @@ Public Class Configuration
                         End If
                     End While
                 Catch ex As Exception
+                    ' A read that fails partway must not pass for the whole file: WPPS would
+                    ' write the partial list back over it.
+                    sr.Close()
+                    Throw
                 End Try
 
                 sr.Close()
-            Catch ex As Exception
+            Catch ex As FileNotFoundException
             End Try
         End SyncLock
         Return file

@@ -7,6 +7,9 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Points are kept as comma-separated text in mm, so numbers are shown, typed and saved
+        ' with a decimal point whatever the machine's culture.
+        Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
         configs = New Configuration
         logs = New Logger("StageLogs.txt")
         configs.ReaderThreadShutdown = True
@@ -470,8 +473,9 @@ Partial Public Class Form1
             JogNumbers.BackColor = Color.White
         Catch ex As Exception
             ' Any failure during the jog turns the distance field red. A successful jog turns it
-            ' white again.
+            ' white again. The joystick is switched back on either way.
             JogNumbers.BackColor = Color.Red
+            controller.setJoystickEnabled(True)
         End Try
     End Sub
 
@@ -485,6 +489,7 @@ Partial Public Class Form1
             JogNumbers.BackColor = Color.White
         Catch ex As Exception
             JogNumbers.BackColor = Color.Red
+            controller.setJoystickEnabled(True)
         End Try
     End Sub
 
@@ -498,6 +503,7 @@ Partial Public Class Form1
             JogNumbers.BackColor = Color.White
         Catch ex As Exception
             JogNumbers.BackColor = Color.Red
+            controller.setJoystickEnabled(True)
         End Try
     End Sub
 
@@ -511,6 +517,7 @@ Partial Public Class Form1
             JogNumbers.BackColor = Color.White
         Catch ex As Exception
             JogNumbers.BackColor = Color.Red
+            controller.setJoystickEnabled(True)
         End Try
     End Sub
 
@@ -677,10 +684,11 @@ Partial Public Class Form1
             sfg.InitialDirectory = SavedProgramDirectoryTextBox.Text
         End If
         If sfg.ShowDialog() = DialogResult.OK Then
+            Dim xmlWrite As Xml.XmlWriter = Nothing
             Try
                 Dim settings As New Xml.XmlWriterSettings
                 settings.Indent = True
-                Dim xmlWrite As Xml.XmlWriter = Xml.XmlWriter.Create(sfg.FileName, settings)
+                xmlWrite = Xml.XmlWriter.Create(sfg.FileName, settings)
                 xmlWrite.WriteStartDocument()
                 ' Layout: Program holds UseMetric, then Home with X, Y and optional Z, then Points
                 ' with one Point per entry, each holding X, Y and optional Z.
@@ -749,6 +757,8 @@ Partial Public Class Form1
                 configs.programWasModified = False
 
             Catch ex As Exception
+                ' The file is released even when a point or a write fails partway.
+                If Not xmlWrite Is Nothing Then xmlWrite.Close()
                 MessageBox.Show(ex.Message)
             End Try
         End If

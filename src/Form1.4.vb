@@ -477,7 +477,9 @@ Partial Public Class Form1
                         configs.programEndedTime = Now
                     End If
                     If Not configs.runningProgram Then
-                        If configs.AutoRunProgram And Not (configs.moveLoadPositionAfterProgram And configs.enableLoader) Then
+                        ' Only a program that can start is queued: a refused start never marks
+                        ' the program running, so it would be queued again on every pass.
+                        If configs.AutoRunProgram And Not (configs.moveLoadPositionAfterProgram And configs.enableLoader) And Not configs.programHasOutOfRangePoints And configs.pointsinsteps.Count > 0 Then
                             If configs.programEndedTime.AddSeconds(configs.programEndedInterval) < Now Then
                                 ' BeginInvoke queues the start on the UI thread and returns at
                                 ' once, so this loop keeps running while the program starts.

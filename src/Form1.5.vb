@@ -408,7 +408,8 @@ Partial Public Class Form1
 
     Private Sub JoystickSuperSlowSpeedZNumbers_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles JoystickSuperSlowSpeedZNumbers.ValueChanged
         configs.jsslowz = Convert.ToInt32(JoystickSuperSlowSpeedZNumbers.Value)
-        If Not controller Is Nothing And configs.stageHasZ Then
+        ' As for X and Y, old-style controllers get no super-slow variable.
+        If Not controller Is Nothing And configs.stageHasZ And Not configs.oldStyle Then
             controller.SetVariable("N1", configs.jsslowz.ToString, "Z"c)
         End If
     End Sub

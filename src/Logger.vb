@@ -92,21 +92,23 @@ Public Class Logger
             End SyncLock
 
             While toFlush IsNot Nothing
+                Dim sw As StreamWriter = Nothing
                 Try
-                    Dim sw As StreamWriter
                     Dim error1 As ArrayList
                     error1 = New ArrayList
                     ' The date comes from the time of writing, not the message timestamps. Month
-                    ' and day are padded to two digits, so month 3 becomes "03".
-                    prefix = Now.Year.ToString + "_"
-                    If Now.Month < 10 Then
+                    ' and day are padded to two digits, so month 3 becomes "03". One reading of
+                    ' the clock gives all three, so the name never mixes two dates.
+                    Dim today As Date = Now
+                    prefix = today.Year.ToString + "_"
+                    If today.Month < 10 Then
                         prefix = prefix + "0"
                     End If
-                    prefix = prefix + Now.Month.ToString + "_"
-                    If Now.Day < 10 Then
+                    prefix = prefix + today.Month.ToString + "_"
+                    If today.Day < 10 Then
                         prefix = prefix + "0"
                     End If
-                    prefix = prefix + Now.Day.ToString + "_"
+                    prefix = prefix + today.Day.ToString + "_"
                     sw = New StreamWriter(New FileStream(prefix + file, FileMode.Append))
                     For Each l As LogMessage In toFlush
                         sw.WriteLine(l.timestamp.ToString + " : " + l.message)
@@ -114,6 +116,11 @@ Public Class Logger
                     sw.Close()
                     toFlush = Nothing
                 Catch ex As Exception
+                    ' The writer is closed so its handle does not block the retry.
+                    Try
+                        If Not sw Is Nothing Then sw.Close()
+                    Catch
+                    End Try
                     numjam = numjam + 1
                     If numjam > 100 Then
                         MessageBox.Show("Error writing log file: " + ex.Message + Chr(13) + Chr(10) + " --Some logs may have been discarded or written multiple times--")

@@ -76,6 +76,7 @@ Public Class StageController2or3
         End SyncLock
         ' Async mode lets the X, Y and Z sequences below run side by side on the background
         ' thread, instead of each command() call draining its queue first.
+        Dim wasAsync As Boolean = threadActive
         setAsyncMode(True)
         ' LM is read now, before the sequences are queued, and written back at the end of each
         ' sequence so the temporary "LM=1" does not persist.
@@ -92,7 +93,7 @@ Public Class StageController2or3
         End If
         ' Async mode stays on only if the caller had it on already. Otherwise turning it off makes
         ' the next call drain the queues on this thread.
-        If Not threadActive Then setAsyncMode(False)
+        If Not wasAsync Then setAsyncMode(False)
         ' With async mode off, this returns only once every queue is empty and no drive reports
         ' motion, so initialized is set after the homing moves.
         executeCommands()
@@ -292,7 +293,7 @@ Public Class StageController2or3
         ' The lift, the X/Y move and the final Z move are separated by SYNC. X and Y wait for the
         ' lift, and Z lowers only after both arrive.
         If configs.moveZup Then
-            addMX(configs.moveZupDistance * -1, z * -1 + configs.offsetz, "Z")
+            addMX(configs.moveZupDistance * -1, z * -1, "Z")
             addsync()
         End If
         addmovedriveto(x, "X")
@@ -610,16 +611,16 @@ Public Class StageController2or3
         End Try
         'THis is empty, right now
         driveOutput = ""
-        'Start the check thread.
-        driveOutputChecking = True
-        Dim executionthread As Thread
-        executionthread = New Thread(AddressOf checkForOutput)
-        executionthread.Start()
         stepMultiplier = 1
         initialized = False
         timeoutcounter = 0
         sendlock = New Object
         execlock = New Object
+        'Start the check thread.
+        driveOutputChecking = True
+        Dim executionthread As Thread
+        executionthread = New Thread(AddressOf checkForOutput)
+        executionthread.Start()
     End Sub
 
     '' <summary>
@@ -646,11 +647,13 @@ Public Class StageController2or3
     Public Sub showSetup(ByVal parent As IWin32Window)
         Dim dia As New SetupDialog(Me)
         Dim diar As DialogResult = dia.ShowDialog(parent)
+        dia.Dispose()
     End Sub
 
     Public Sub showSetup()
         Dim dia As New SetupDialog(Me)
         Dim diar As DialogResult = dia.ShowDialog
+        dia.Dispose()
     End Sub
 
     Public Sub setJoystickSpeed(ByVal speed As Integer, ByVal drive As Char)
@@ -860,7 +863,7 @@ Public Class StageController2or3
                             If currentcommand.Length > 0 Then logs.log("Sent command: " & drive.ToString & currentcommand & vbNewLine)
                             ' A drive that dequeues SYNC is held until every present drive has
                             ' dequeued one, and the last to arrive releases all. addsync queues
-                            ' exactly one per drive.
+                            ' exactly one per present drive.
                             If currentcommand.Equals("SYNC") Then ' if the drive gets a sync command, wait until all drives hit it before releasing them all.
                                 criticalMove(drive) = True
                                 Dim go As Boolean = True
@@ -970,6 +973,7 @@ Public Class StageController2or3
 
     Public Sub addsync()
         For Each drive As Char In drives
+            If drive = "Z" And Not configs.stageHasZ Then Continue For
             addCommand("SYNC", drive)
         Next
     End Sub

@@ -51,6 +51,14 @@ Public Class LoaderTests
             Assert.Equal({51200L, 76800L}, {rig.Steps("X"c), rig.Steps("Y"c)})
             Assert.True(rig.Configs().locked)
             client.Close()
+            ' Once the handler has closed its connection, it can connect again and is answered.
+            StageRig.WaitFor(Function() rig.Log().Contains("Lost connection to handler software"))
+            StageRig.Pump(1000)
+            client = New TcpClient()
+            client.Connect(IPAddress.Loopback, port)
+            Assert.Equal("GOOD", Ask(client.GetStream(), "UNLOCK"))
+            StageRig.WaitFor(Function() f.go0Button.Enabled)
+            client.Close()
         End Using
     End Sub
 

@@ -66,6 +66,8 @@ Public Class ProgramTests
 
     <Fact>
     Public Sub TheProgramIsSavedToItsFileAndLoadedBack()
+        ' On a machine whose culture writes a decimal comma, as "1,5".
+        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Using rig As New StageRig(Zero)
             Dim f = rig.Start()
             StageRig.AddPoint(f, "1", "2")

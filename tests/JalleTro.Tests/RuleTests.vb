@@ -33,6 +33,11 @@ Public Class RuleTests
         c.WPPS("C", "W", "6")
         c.RPPS("A", "X")
         Assert.Equal({"[A]", "Z= 3", "[B]", "Y= 4", "[C]", "W= 6"}, File.ReadAllLines("stage.ini"))
+        ' A file that is there but can't be read is not taken for an empty one and written over.
+        Using held As New FileStream("stage.ini", FileMode.Open, FileAccess.Read, FileShare.Write)
+            Assert.ThrowsAny(Of IOException)(Sub() c.WPPS("A", "Z", "7"))
+        End Using
+        Assert.Equal({"[A]", "Z= 3", "[B]", "Y= 4", "[C]", "W= 6"}, File.ReadAllLines("stage.ini"))
     End Sub
 
     <Fact>

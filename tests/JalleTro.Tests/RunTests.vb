@@ -52,6 +52,15 @@ Public Class RunTests
             Assert.Contains("Can't run program as it contains invalid points.", d.Shown.Single())
             Assert.False(rig.Configs().runningProgram)
             Assert.Equal(25600, rig.Steps("X"c))
+            ' Auto-run does not try to start it again and again, one refusal box after another.
+            Using boxes As New Dialogs(Enumerable.Repeat(Of Action(Of Form))(AddressOf Dialogs.Ok, 100).ToArray())
+                f.AutoRunProgramInterval.Value = 0
+                f.AutoRunProgramCheckBox.Checked = True
+                StageRig.Pump(1500)
+                f.AutoRunProgramCheckBox.Checked = False
+                StageRig.Pump(300)
+                Assert.Empty(boxes.Shown)
+            End Using
         End Using
     End Sub
 

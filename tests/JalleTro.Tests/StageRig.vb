@@ -65,7 +65,7 @@ Public Class StageRig
     ''' <summary>Waits until the controller has sent everything and no drive moves.</summary>
     Public Sub Settle()
         If Form.IsDisposed OrElse Form.controller Is Nothing Then Return
-        ' addsync queues a SYNC for Z even on a stage without Z, where it is never sent: only the present drives count.
+        ' Only the present drives count.
         Dim queues = CType(Field(Form.controller, "commandQueues"), Hashtable)
         Dim drives = If(Configs().stageHasZ, "XYZ", "XY")
         WaitFor(Function() drives.All(Function(d) CType(queues(d), Queue).Count = 0 AndAlso Not Form.controller.IsMotorMoving(d)))

@@ -24,6 +24,11 @@ Public Class StartTests
             Assert.Equal(2560000, rig.Configs().maxy)
             Assert.Equal("1", f.controller.GetVariable("II", "Y"c))
             Assert.Equal(0, rig.Steps("X"c))
+            ' Without async mode, homing returns only once every drive has homed.
+            f.controller.setAsyncMode(False)
+            f.controller.initialize_stage(10000UI)
+            Assert.False(f.controller.commandsPending())
+            Assert.Equal(2560000, rig.Steps("X"c))
         End Using
     End Sub
 
