@@ -490,7 +490,9 @@ Partial Public Class Form1
                         If configs.AutoMoveNextPosition Then
                             If configs.lastMoveEndedTime.AddSeconds(configs.lastMoveEndedInterval) < Now Then
                                 configs.lastMoveEndedTime = Nothing
-                                goNextPoint()
+                                ' goNextPoint changes the list and its boxes, so it runs on the UI
+                                ' thread; Invoke waits for it, so the move is queued before the sleep.
+                                go0Button.Invoke(New Action(AddressOf goNextPoint))
                                 ' The interval is in seconds and addsleep takes milliseconds; 2.5
                                 ' s becomes 2500.
                                 controller.addsleep(configs.lastMoveEndedInterval * 1000)
