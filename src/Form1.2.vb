@@ -46,9 +46,6 @@ Partial Public Class Form1
                 ' most 257 bytes.
                 Dim bytes(256) As Byte
                 Dim i As Integer = stream.Read(bytes, 0, bytes.Length)
-                ' A read of 0 bytes means the handler closed the connection: the Catch below drops
-                ' the stream so runSocket accepts a new one.
-                If i = 0 Then Throw New EndOfStreamException("The handler closed the connection.")
                 If i <> 0 Then
                     Dim goodcommand As Boolean = True
                     Dim data As String
@@ -116,6 +113,10 @@ Partial Public Class Form1
                         End If
                         stream.Write(returndata, 0, returndata.Length)
                     Next
+                Else
+                    ' A read of 0 bytes means the handler closed the connection: the Catch below
+                    ' drops the stream so runSocket accepts a new one.
+                    Throw New EndOfStreamException("The handler closed the connection.")
                 End If
             Catch ex As System.Exception
                 controller.log("Lost connection to handler software: " + ex.Message)
