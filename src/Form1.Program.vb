@@ -516,7 +516,7 @@ Partial Public Class Form1
         configs.homeStageWhenProgramRuns = RehomeOnProgramRunCheckBox.Checked
     End Sub
 
-    Private Sub InspectionPointsListBox_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PointsListBox.DoubleClick
+    Private Sub PointsListBox_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PointsListBox.DoubleClick
         moveToSelectedPoint()
     End Sub
 

@@ -6,7 +6,7 @@ Partial Public Class Form1
     ''' all boxes are valid. The point is stored in steps, then shifted up to sit just below the
     ''' selected row.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertNewPointButton.Click
+    Private Sub InsertNewPointButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertNewPointButton.Click
         'add a new point to the list of points.  If an item in the list is selected then add it in below that position.
         Dim s As String
         ' Set for out-of-range values and for an unparsable X, so later boxes are still checked
@@ -155,7 +155,7 @@ Partial Public Class Form1
         ' the controller.
         StageMaxSpeedNumbers.Value = configs.vm / controller.getStepConversionFactor
         StageHomeSpeedNumbers.Value = configs.hm / controller.getStepConversionFactor
-        StageAccellerationNumbers.Value = configs.A / controller.getStepConversionFactor
+        StageAccelerationNumbers.Value = configs.A / controller.getStepConversionFactor
         StageDecelerationNumbers.Value = configs.D / controller.getStepConversionFactor
         ' Z values use the separate Z factor.
         StageMaxSpeedZNumbers.Value = configs.vmZ / controller.getStepConversionFactorZ
@@ -201,7 +201,7 @@ Partial Public Class Form1
         resetLeadScrewPitchTextBoxZ()
     End Sub
 
-    Private Sub PortTextBox_TextChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PortTextBox.TextChanged
+    Private Sub PortTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PortTextBox.TextChanged
         ' Stored on every keystroke; nothing here reopens the port.
         configs.comport = PortTextBox.Text
     End Sub
@@ -245,7 +245,7 @@ Partial Public Class Form1
             setupDigitsFormat()
             StageMaxSpeedNumbers.DecimalPlaces = configs.displayDigits
             StageHomeSpeedNumbers.DecimalPlaces = configs.displayDigits
-            StageAccellerationNumbers.DecimalPlaces = configs.displayDigits
+            StageAccelerationNumbers.DecimalPlaces = configs.displayDigits
             StageDecelerationNumbers.DecimalPlaces = configs.displayDigits
             StageMaxSpeedZNumbers.DecimalPlaces = configs.displayDigits
             StageHomeSpeedZNumbers.DecimalPlaces = configs.displayDigits
@@ -332,9 +332,9 @@ Partial Public Class Form1
         configs.hmZ = Convert.ToInt32(StageHomeSpeedZNumbers.Value * controller.getStepConversionFactorZ)
     End Sub
 
-    Private Sub StageAccellerationNumbers_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StageAccellerationNumbers.ValueChanged
+    Private Sub StageAccelerationNumbers_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StageAccelerationNumbers.ValueChanged
         ' X and Y share one acceleration, so the same step value is sent to both.
-        configs.A = Convert.ToInt32(StageAccellerationNumbers.Value * controller.getStepConversionFactor)
+        configs.A = Convert.ToInt32(StageAccelerationNumbers.Value * controller.getStepConversionFactor)
         controller.SetVariable("A", CStr(configs.A), "X"c)
         controller.SetVariable("A", CStr(configs.A), "Y"c)
     End Sub
@@ -394,8 +394,8 @@ Partial Public Class Form1
         AutoRunProgramCheckBox.Enabled = Not MoveLoadPositionAfterProgram.Checked Or (Not configs.enableLoader)
     End Sub
 
-    Private Sub JotstickSuperSlowNumbers_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles JotstickSuperSlowNumbers.ValueChanged
-        configs.jsslow = Convert.ToInt32(JotstickSuperSlowNumbers.Value)
+    Private Sub JoystickSuperSlowNumbers_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles JoystickSuperSlowNumbers.ValueChanged
+        configs.jsslow = Convert.ToInt32(JoystickSuperSlowNumbers.Value)
         If Not controller Is Nothing Then
             ' Old-style controllers get no super-slow variable; the value is only stored.
             If configs.oldStyle Then

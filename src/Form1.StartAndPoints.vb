@@ -52,7 +52,7 @@ Partial Public Class Form1
         JoystickSlowNumbers.Value = configs.jslow
 
         ' new joystick settings
-        JotstickSuperSlowNumbers.Value = configs.jsslow
+        JoystickSuperSlowNumbers.Value = configs.jsslow
         JoystickFastZNumbers.Value = configs.jfastz
         JoystickSlowZNumbers.Value = configs.jslowz
         JoystickSuperSlowSpeedZNumbers.Value = configs.jsslowz
@@ -78,7 +78,7 @@ Partial Public Class Form1
                     ' vm 4000 with a conversion factor of 400 shows 10.
                     StageMaxSpeedNumbers.Value = configs.vm / controller.getStepConversionFactor()
                     StageHomeSpeedNumbers.Value = configs.hm / controller.getStepConversionFactor()
-                    StageAccellerationNumbers.Value = configs.A / controller.getStepConversionFactor()
+                    StageAccelerationNumbers.Value = configs.A / controller.getStepConversionFactor()
                     StageDecelerationNumbers.Value = configs.D / controller.getStepConversionFactor()
 
                     StageMaxSpeedZNumbers.Value = configs.vmZ / controller.getStepConversionFactorZ()
@@ -118,7 +118,7 @@ Partial Public Class Form1
                         ' set old ui visibility
                         forz_label7.Visible = False
                         JoystickSuperSlowSpeedZNumbers.Visible = False
-                        JotstickSuperSlowNumbers.Visible = False
+                        JoystickSuperSlowNumbers.Visible = False
                         JoystickSuperSlowSpeedLabel.Visible = False
                     Else
                         ' adjusting labels so they still work with old ui
@@ -268,7 +268,7 @@ Partial Public Class Form1
             controller.initialized = True
         End If
     End Sub
-    Private Sub Form1_quit(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.FormClosed
+    Private Sub Form1_FormClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.FormClosed
         Try
             controller.finish()
         Catch ex As Exception
@@ -276,7 +276,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub findstring(ByVal text As String) Handles controller.MessageFromDrive
+    Private Sub controller_MessageFromDrive(ByVal text As String) Handles controller.MessageFromDrive
         ' Only messages longer than 5 characters are checked for the XMAX=/YMAX= prefixes. "B1=1"
         ' is 4 characters, so it is handled in the Else branch.
         If text.Length > 5 Then

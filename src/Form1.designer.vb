@@ -104,7 +104,7 @@ Partial Class Form1
         Me.LimitSwitchBufferLabel = New System.Windows.Forms.Label()
         Me.LimitSwitchBufferNumbers = New System.Windows.Forms.NumericUpDown()
         Me.SaveSettingsButton1 = New System.Windows.Forms.Button()
-        Me.JotstickSuperSlowNumbers = New System.Windows.Forms.NumericUpDown()
+        Me.JoystickSuperSlowNumbers = New System.Windows.Forms.NumericUpDown()
         Me.JoystickSuperSlowSpeedLabel = New System.Windows.Forms.Label()
         Me.JoystickSuperSlowSpeedZNumbers = New System.Windows.Forms.NumericUpDown()
         Me.forz_label7 = New System.Windows.Forms.Label()
@@ -114,8 +114,8 @@ Partial Class Form1
         Me.StageDecelerationNumbers = New System.Windows.Forms.NumericUpDown()
         Me.forz_label5 = New System.Windows.Forms.Label()
         Me.StageAccelerationZNumbers = New System.Windows.Forms.NumericUpDown()
-        Me.StageAccellerationLabel = New System.Windows.Forms.Label()
-        Me.StageAccellerationNumbers = New System.Windows.Forms.NumericUpDown()
+        Me.StageAccelerationLabel = New System.Windows.Forms.Label()
+        Me.StageAccelerationNumbers = New System.Windows.Forms.NumericUpDown()
         Me.forz_label1 = New System.Windows.Forms.Label()
         Me.JoystickSlowNumbers = New System.Windows.Forms.NumericUpDown()
         Me.JoystickSlowSpeedLabel = New System.Windows.Forms.Label()
@@ -164,12 +164,12 @@ Partial Class Form1
         CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SpeedsTabPage.SuspendLayout()
         CType(Me.LimitSwitchBufferNumbers, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.JotstickSuperSlowNumbers, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.JoystickSuperSlowNumbers, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.JoystickSuperSlowSpeedZNumbers, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.StageDecelerationZNumbers, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.StageDecelerationNumbers, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.StageAccelerationZNumbers, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.StageAccellerationNumbers, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.StageAccelerationNumbers, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.JoystickSlowNumbers, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.LeadScrewPitchZGroupBox.SuspendLayout()
         CType(Me.JoystickFastNumbers, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -1166,7 +1166,7 @@ Partial Class Form1
         Me.SpeedsTabPage.Controls.Add(Me.LimitSwitchBufferLabel)
         Me.SpeedsTabPage.Controls.Add(Me.LimitSwitchBufferNumbers)
         Me.SpeedsTabPage.Controls.Add(Me.SaveSettingsButton1)
-        Me.SpeedsTabPage.Controls.Add(Me.JotstickSuperSlowNumbers)
+        Me.SpeedsTabPage.Controls.Add(Me.JoystickSuperSlowNumbers)
         Me.SpeedsTabPage.Controls.Add(Me.JoystickSuperSlowSpeedLabel)
         Me.SpeedsTabPage.Controls.Add(Me.JoystickSuperSlowSpeedZNumbers)
         Me.SpeedsTabPage.Controls.Add(Me.forz_label7)
@@ -1176,8 +1176,8 @@ Partial Class Form1
         Me.SpeedsTabPage.Controls.Add(Me.StageDecelerationNumbers)
         Me.SpeedsTabPage.Controls.Add(Me.forz_label5)
         Me.SpeedsTabPage.Controls.Add(Me.StageAccelerationZNumbers)
-        Me.SpeedsTabPage.Controls.Add(Me.StageAccellerationLabel)
-        Me.SpeedsTabPage.Controls.Add(Me.StageAccellerationNumbers)
+        Me.SpeedsTabPage.Controls.Add(Me.StageAccelerationLabel)
+        Me.SpeedsTabPage.Controls.Add(Me.StageAccelerationNumbers)
         Me.SpeedsTabPage.Controls.Add(Me.forz_label1)
         Me.SpeedsTabPage.Controls.Add(Me.JoystickSlowNumbers)
         Me.SpeedsTabPage.Controls.Add(Me.JoystickSlowSpeedLabel)
@@ -1232,15 +1232,15 @@ Partial Class Form1
         Me.ToolTip1.SetToolTip(Me.SaveSettingsButton1, "Saves these settings and the stage 0 position to the config file.")
         Me.SaveSettingsButton1.UseVisualStyleBackColor = True
         '
-        'JotstickSuperSlowNumbers
+        'JoystickSuperSlowNumbers
         '
-        Me.JotstickSuperSlowNumbers.Increment = New Decimal(New Integer() {10, 0, 0, 0})
-        Me.JotstickSuperSlowNumbers.Location = New System.Drawing.Point(177, 278)
-        Me.JotstickSuperSlowNumbers.Maximum = New Decimal(New Integer() {5000, 0, 0, 0})
-        Me.JotstickSuperSlowNumbers.Name = "JotstickSuperSlowNumbers"
-        Me.JotstickSuperSlowNumbers.Size = New System.Drawing.Size(98, 20)
-        Me.JotstickSuperSlowNumbers.TabIndex = 104
-        Me.ToolTip1.SetToolTip(Me.JotstickSuperSlowNumbers, "The speed the stage moves when it homes.")
+        Me.JoystickSuperSlowNumbers.Increment = New Decimal(New Integer() {10, 0, 0, 0})
+        Me.JoystickSuperSlowNumbers.Location = New System.Drawing.Point(177, 278)
+        Me.JoystickSuperSlowNumbers.Maximum = New Decimal(New Integer() {5000, 0, 0, 0})
+        Me.JoystickSuperSlowNumbers.Name = "JoystickSuperSlowNumbers"
+        Me.JoystickSuperSlowNumbers.Size = New System.Drawing.Size(98, 20)
+        Me.JoystickSuperSlowNumbers.TabIndex = 104
+        Me.ToolTip1.SetToolTip(Me.JoystickSuperSlowNumbers, "The speed the stage moves when it homes.")
         '
         'JoystickSuperSlowSpeedLabel
         '
@@ -1329,24 +1329,24 @@ Partial Class Form1
         Me.StageAccelerationZNumbers.TabIndex = 98
         Me.ToolTip1.SetToolTip(Me.StageAccelerationZNumbers, "The speed the stage moves when it homes.")
         '
-        'StageAccellerationLabel
+        'StageAccelerationLabel
         '
-        Me.StageAccellerationLabel.AutoSize = True
-        Me.StageAccellerationLabel.Location = New System.Drawing.Point(71, 90)
-        Me.StageAccellerationLabel.Name = "StageAccellerationLabel"
-        Me.StageAccellerationLabel.Size = New System.Drawing.Size(100, 13)
-        Me.StageAccellerationLabel.TabIndex = 97
-        Me.StageAccellerationLabel.Text = "Stage Acceleration:"
+        Me.StageAccelerationLabel.AutoSize = True
+        Me.StageAccelerationLabel.Location = New System.Drawing.Point(71, 90)
+        Me.StageAccelerationLabel.Name = "StageAccelerationLabel"
+        Me.StageAccelerationLabel.Size = New System.Drawing.Size(100, 13)
+        Me.StageAccelerationLabel.TabIndex = 97
+        Me.StageAccelerationLabel.Text = "Stage Acceleration:"
         '
-        'StageAccellerationNumbers
+        'StageAccelerationNumbers
         '
-        Me.StageAccellerationNumbers.DecimalPlaces = 3
-        Me.StageAccellerationNumbers.Location = New System.Drawing.Point(177, 88)
-        Me.StageAccellerationNumbers.Maximum = New Decimal(New Integer() {2000, 0, 0, 0})
-        Me.StageAccellerationNumbers.Name = "StageAccellerationNumbers"
-        Me.StageAccellerationNumbers.Size = New System.Drawing.Size(98, 20)
-        Me.StageAccellerationNumbers.TabIndex = 96
-        Me.ToolTip1.SetToolTip(Me.StageAccellerationNumbers, "The speed the stage moves when it homes.")
+        Me.StageAccelerationNumbers.DecimalPlaces = 3
+        Me.StageAccelerationNumbers.Location = New System.Drawing.Point(177, 88)
+        Me.StageAccelerationNumbers.Maximum = New Decimal(New Integer() {2000, 0, 0, 0})
+        Me.StageAccelerationNumbers.Name = "StageAccelerationNumbers"
+        Me.StageAccelerationNumbers.Size = New System.Drawing.Size(98, 20)
+        Me.StageAccelerationNumbers.TabIndex = 96
+        Me.ToolTip1.SetToolTip(Me.StageAccelerationNumbers, "The speed the stage moves when it homes.")
         '
         'forz_label1
         '
@@ -1668,12 +1668,12 @@ Partial Class Form1
         Me.SpeedsTabPage.ResumeLayout(False)
         Me.SpeedsTabPage.PerformLayout()
         CType(Me.LimitSwitchBufferNumbers, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.JotstickSuperSlowNumbers, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.JoystickSuperSlowNumbers, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.JoystickSuperSlowSpeedZNumbers, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.StageDecelerationZNumbers, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.StageDecelerationNumbers, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.StageAccelerationZNumbers, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.StageAccellerationNumbers, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.StageAccelerationNumbers, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.JoystickSlowNumbers, System.ComponentModel.ISupportInitialize).EndInit()
         Me.LeadScrewPitchZGroupBox.ResumeLayout(False)
         Me.LeadScrewPitchZGroupBox.PerformLayout()

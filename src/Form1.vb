@@ -44,12 +44,12 @@ Partial Public Class Form1
     Friend WithEvents StageDecelerationNumbers As System.Windows.Forms.NumericUpDown
     Friend WithEvents forz_label5 As System.Windows.Forms.Label
     Friend WithEvents StageAccelerationZNumbers As System.Windows.Forms.NumericUpDown
-    Friend WithEvents StageAccellerationLabel As System.Windows.Forms.Label
-    Friend WithEvents StageAccellerationNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents StageAccelerationLabel As System.Windows.Forms.Label
+    Friend WithEvents StageAccelerationNumbers As System.Windows.Forms.NumericUpDown
     Friend WithEvents GoLoadPositionButton As System.Windows.Forms.Button
     Friend WithEvents SetLoadPositionButton As System.Windows.Forms.Button
     Friend WithEvents MoveLoadPositionAfterProgram As System.Windows.Forms.CheckBox
-    Friend WithEvents JotstickSuperSlowNumbers As System.Windows.Forms.NumericUpDown
+    Friend WithEvents JoystickSuperSlowNumbers As System.Windows.Forms.NumericUpDown
     Friend WithEvents JoystickSuperSlowSpeedLabel As System.Windows.Forms.Label
     Friend WithEvents JoystickSuperSlowSpeedZNumbers As System.Windows.Forms.NumericUpDown
     Friend WithEvents forz_label7 As System.Windows.Forms.Label

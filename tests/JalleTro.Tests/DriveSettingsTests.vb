@@ -10,9 +10,9 @@ Public Class DriveSettingsTests
             Dim f = rig.StartAdmin("SpeedsTabPage")
             f.StageMaxSpeedNumbers.Value = 10
             f.StageHomeSpeedNumbers.Value = 5
-            f.StageAccellerationNumbers.Value = 20
+            f.StageAccelerationNumbers.Value = 20
             f.StageDecelerationNumbers.Value = 30
-            f.JotstickSuperSlowNumbers.Value = 7
+            f.JoystickSuperSlowNumbers.Value = 7
             f.JoystickSlowNumbers.Value = 70
             f.JoystickFastNumbers.Value = 700
             f.LimitSwitchBufferNumbers.Value = 2
@@ -127,7 +127,7 @@ Public Class DriveSettingsTests
         Using rig As New StageRig("", "XY", "homed oldstyle")
             Dim f = rig.Start()
             Assert.True(rig.Configs().oldStyle)
-            Assert.False(f.JotstickSuperSlowNumbers.Visible)
+            Assert.False(f.JoystickSuperSlowNumbers.Visible)
             f.JoystickFastNumbers.Value = 2000
             rig.Settle()
             For Each drive In "XY"
