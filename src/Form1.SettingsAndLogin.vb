@@ -11,7 +11,7 @@ Partial Public Class Form1
         Dim s As String
         ' Set for out-of-range values and for an unparsable X, so later boxes are still checked
         ' and coloured before the early exit.
-        Dim error22mm As Boolean = False
+        Dim hasInvalidData As Boolean = False
         Try
             Dim x As Decimal = Decimal.Parse(AddNewPointXTextBox.Text) 'sanity check.. make sure it can be converted to actual number and isn't out of range
             ' Open range: 310 and -310 themselves are rejected.
@@ -19,11 +19,11 @@ Partial Public Class Form1
                 AddNewPointXTextBox.BackColor = Color.White
             Else
                 AddNewPointXTextBox.BackColor = Color.Red
-                error22mm = True
+                hasInvalidData = True
             End If
         Catch ex As Exception
             AddNewPointXTextBox.BackColor = Color.Red
-            error22mm = True
+            hasInvalidData = True
         End Try
         Try
             Dim y As Decimal = Decimal.Parse(AddNewPointYTextBox.Text) 'sanity check.. make sure it can be converted to actual number and isn't out of range
@@ -31,7 +31,7 @@ Partial Public Class Form1
                 AddNewPointYTextBox.BackColor = Color.White
             Else
                 AddNewPointYTextBox.BackColor = Color.Red
-                error22mm = True
+                hasInvalidData = True
             End If
         Catch ex As Exception
             AddNewPointYTextBox.BackColor = Color.Red
@@ -47,17 +47,17 @@ Partial Public Class Form1
                     AddNewPointZTextBox.BackColor = Color.White
                 Else
                     AddNewPointZTextBox.BackColor = Color.Red
-                    error22mm = True
+                    hasInvalidData = True
                 End If
             Catch ex As Exception
                 AddNewPointZTextBox.BackColor = Color.Red
                 Exit Sub
             End Try
-            If error22mm Then Exit Sub
+            If hasInvalidData Then Exit Sub
             s = AddNewPointXTextBox.Text + ", " + AddNewPointYTextBox.Text + ", " + AddNewPointZTextBox.Text
         End If
         ' Covers the X/Y-only case; with Z the same test has already run above.
-        If error22mm Then Exit Sub
+        If hasInvalidData Then Exit Sub
         s = convertPointFromMM(s)
         ' Appended at the end first; the loop below moves it into place.
         configs.pointsinsteps.Add(s)
@@ -446,12 +446,12 @@ Partial Public Class Form1
             configs.admin = False
             Return True
         End If
-        Dim CheckPasswordDialog As New CheckPasswordDialog
-        CheckPasswordDialog.setUserPass(configs.UserPassword)
-        CheckPasswordDialog.setAdminPass(configs.AdminPassword)
+        Dim passwordDialog As New CheckPasswordDialog
+        passwordDialog.setUserPass(configs.UserPassword)
+        passwordDialog.setAdminPass(configs.AdminPassword)
         ' The dialog reports the role through its result: OK means admin, Yes means user, No means
         ' quit. Anything else is a wrong password.
-        Dim dr As DialogResult = CheckPasswordDialog.ShowDialog()
+        Dim dr As DialogResult = passwordDialog.ShowDialog()
         If (dr = Windows.Forms.DialogResult.OK) Then
             logs.log("Administrator logged in.")
             configs.admin = True

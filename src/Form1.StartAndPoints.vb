@@ -200,46 +200,45 @@ Partial Public Class Form1
 
 
     Sub rehomeStageIfRequired()
-        Dim offsetX As String = ""
-        Dim offsetY As String = ""
-        Dim offsetZ As String = ""
-        Dim borderX As String
-        Dim borderY As String = "0"
-        Dim borderZ As String = "0"
+        Dim initializedX As String = ""
+        Dim programVersionY As String = ""
+        Dim programVersionZ As String = ""
+        Dim programVersionX As String
+        Dim initializedY As String = "0"
+        Dim initializedZ As String = "0"
 
         Try
-            borderX = controller.GetVariable("PV", "X"c)
+            programVersionX = controller.GetVariable("PV", "X"c)
             ' An empty PV on X is treated as no connection. The method returns without touching
             ' controller.initialized or configs.locked.
-            If borderX = "" Then
+            If programVersionX = "" Then
                 MessageBox.Show("ERROR! Not connected to stage controller.")
                 Exit Sub
             End If
-            offsetX = controller.GetVariable("II", "X"c)
-            offsetY = controller.GetVariable("PV", "Y"c)
-            borderY = controller.GetVariable("II", "Y"c)
+            initializedX = controller.GetVariable("II", "X"c)
+            programVersionY = controller.GetVariable("PV", "Y"c)
+            initializedY = controller.GetVariable("II", "Y"c)
             If configs.stageHasZ Then
-                offsetZ = controller.GetVariable("PV", "Z"c)
-                borderZ = controller.GetVariable("II", "Z"c)
+                programVersionZ = controller.GetVariable("PV", "Z"c)
+                initializedZ = controller.GetVariable("II", "Z"c)
             Else
-                offsetZ = "0"
+                programVersionZ = "0"
             End If
         Catch
             ' These fallbacks make the II test above fail, which forces the rehome prompt. They
             ' also keep the PV test below false, so no joystick programs are written after a
             ' failed read.
-            borderX = "28"
-            offsetY = "29"
-            offsetZ = "29"
-            offsetX = "0"
-            borderY = "0"
-            borderZ = "0"
+            programVersionX = "28"
+            programVersionY = "29"
+            programVersionZ = "29"
+            initializedX = "0"
+            initializedY = "0"
+            initializedZ = "0"
         End Try
 
-        ' And binds tighter than Or, so this reads offsetX <> "1" Or borderY <> "1" Or (borderZ <>
-        ' "1" And stageHasZ). Despite their names, offsetX, borderY and borderZ hold the II values
-        ' of X, Y and Z, and the Z value only counts when the stage has a Z axis.
-        If offsetX <> "1" Or borderY <> "1" Or borderZ <> "1" And configs.stageHasZ Then
+        ' And binds tighter than Or, so this reads initializedX <> "1" Or initializedY <> "1" Or
+        ' (initializedZ <> "1" And stageHasZ): the Z value only counts when the stage has a Z axis.
+        If initializedX <> "1" Or initializedY <> "1" Or initializedZ <> "1" And configs.stageHasZ Then
             configs.locked = False
             controller.initialized = False
             Dim res As DialogResult = MessageBox.Show("Stage must be rehomed!" & vbCrLf & "Press OK to rehome stage.", "Rehome Stage?", MessageBoxButtons.OKCancel)
@@ -249,7 +248,7 @@ Partial Public Class Form1
                 ' And binds tighter than Or. The joystick programs are rewritten when any axis
                 ' returned a PV that is neither empty nor the fallback value set in the Catch. The
                 ' Z term also requires stageHasZ. Old-style stages never get them rewritten here.
-                If borderX <> "28" And borderX <> "" Or offsetY <> "29" And offsetY <> "" Or offsetZ <> "29" And configs.stageHasZ And offsetZ <> "" Then
+                If programVersionX <> "28" And programVersionX <> "" Or programVersionY <> "29" And programVersionY <> "" Or programVersionZ <> "29" And configs.stageHasZ And programVersionZ <> "" Then
                     If configs.oldStyle = False Then
                         controller.writeJoystickProgram("X"c, configs.jsslow.ToString, configs.jslow.ToString, configs.jfast.ToString)
                         controller.writeJoystickProgram("Y"c, configs.jsslow.ToString, configs.jslow.ToString, configs.jfast.ToString)

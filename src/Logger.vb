@@ -79,7 +79,7 @@ Public Class Logger
     End Sub
 
     Public Sub flush()
-        Dim numjam As Int32 = 0
+        Dim failedWrites As Int32 = 0
         Dim prefix As String
 
         ' flushlock lets only one flush run at a time. The batch is swapped out under locker so
@@ -121,8 +121,8 @@ Public Class Logger
                         If Not sw Is Nothing Then sw.Close()
                     Catch
                     End Try
-                    numjam = numjam + 1
-                    If numjam > 100 Then
+                    failedWrites = failedWrites + 1
+                    If failedWrites > 100 Then
                         MessageBox.Show("Error writing log file: " + ex.Message + Chr(13) + Chr(10) + " --Some logs may have been discarded or written multiple times--")
                         Exit Sub
                     End If

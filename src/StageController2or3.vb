@@ -70,7 +70,7 @@ Public Class StageController2or3
         End If
     End Sub
 
-    Public Sub initialize_stage(ByVal sl2 As UInteger)
+    Public Sub initialize_stage(ByVal slowHomeSpeed As UInteger)
         SyncLock execlock
             initialized = False
         End SyncLock
@@ -85,11 +85,11 @@ Public Class StageController2or3
 
         ' The PR line prints P wrapped in braces, which findstring turns into a MessageFromDrive
         ' event starting "XMAX=".
-        command({"E", "VA II", "PR ER", "LM=1", "VM=" & configs.vm.ToString, "A=" & configs.A.ToString, "D=" & configs.D.ToString, "SL -" & configs.hm.ToString, "PR ER", "MR " & configs.LimitSwitchBuffer.ToString, "SL -" & sl2.ToString, "MR " & configs.LimitSwitchBuffer.ToString, "P=0", "SL " & configs.hm.ToString, "PR ER", "MR -" & configs.LimitSwitchBuffer.ToString, "SL " & sl2.ToString, "MR -" & configs.LimitSwitchBuffer.ToString, "PR ""{XMAX=""" & ",P,""}""", "LM=" & xlm, "EX SU"}, "X")
-        command({"E", "VA II", "PR ER", "LM=1", "VM=" & configs.vm.ToString, "A=" & configs.A.ToString, "D=" & configs.D.ToString, "SL -" & configs.hm.ToString, "PR ER", "MR " & configs.LimitSwitchBuffer.ToString, "SL -" & sl2.ToString, "MR " & configs.LimitSwitchBuffer.ToString, "P=0", "SL " & configs.hm.ToString, "PR ER", "MR -" & configs.LimitSwitchBuffer.ToString, "SL " & sl2.ToString, "MR -" & configs.LimitSwitchBuffer.ToString, "PR ""{YMAX=""" & ",P,""}""", "LM=" & ylm, "EX SU"}, "Y")
+        command({"E", "VA II", "PR ER", "LM=1", "VM=" & configs.vm.ToString, "A=" & configs.A.ToString, "D=" & configs.D.ToString, "SL -" & configs.hm.ToString, "PR ER", "MR " & configs.LimitSwitchBuffer.ToString, "SL -" & slowHomeSpeed.ToString, "MR " & configs.LimitSwitchBuffer.ToString, "P=0", "SL " & configs.hm.ToString, "PR ER", "MR -" & configs.LimitSwitchBuffer.ToString, "SL " & slowHomeSpeed.ToString, "MR -" & configs.LimitSwitchBuffer.ToString, "PR ""{XMAX=""" & ",P,""}""", "LM=" & xlm, "EX SU"}, "X")
+        command({"E", "VA II", "PR ER", "LM=1", "VM=" & configs.vm.ToString, "A=" & configs.A.ToString, "D=" & configs.D.ToString, "SL -" & configs.hm.ToString, "PR ER", "MR " & configs.LimitSwitchBuffer.ToString, "SL -" & slowHomeSpeed.ToString, "MR " & configs.LimitSwitchBuffer.ToString, "P=0", "SL " & configs.hm.ToString, "PR ER", "MR -" & configs.LimitSwitchBuffer.ToString, "SL " & slowHomeSpeed.ToString, "MR -" & configs.LimitSwitchBuffer.ToString, "PR ""{YMAX=""" & ",P,""}""", "LM=" & ylm, "EX SU"}, "Y")
         If configs.stageHasZ Then
             Dim zlm As String = getvar("LM", "Z")
-            command({"E", "VA II", "PR ER", "LM=1", "VM=" & configs.vmZ.ToString, "A=" & configs.AZ.ToString, "D=" & configs.DZ.ToString, "SL -" & configs.hmZ.ToString, "PR ER", "MR " & configs.LimitSwitchBuffer.ToString, "SL -" & sl2.ToString, "MR " & configs.LimitSwitchBuffer.ToString, "P=0", "LM=" & zlm, "EX SU"}, "Z")
+            command({"E", "VA II", "PR ER", "LM=1", "VM=" & configs.vmZ.ToString, "A=" & configs.AZ.ToString, "D=" & configs.DZ.ToString, "SL -" & configs.hmZ.ToString, "PR ER", "MR " & configs.LimitSwitchBuffer.ToString, "SL -" & slowHomeSpeed.ToString, "MR " & configs.LimitSwitchBuffer.ToString, "P=0", "LM=" & zlm, "EX SU"}, "Z")
         End If
         ' Async mode stays on only if the caller had it on already. Otherwise turning it off makes
         ' the next call drain the queues on this thread.
@@ -271,9 +271,9 @@ Public Class StageController2or3
         If drive = "Z" Then
             ' The Integer conversion rounds to whole steps. Example: 1.5 mm at 400 steps per mm is
             ' 600 steps, negated for Z.
-            dist = distance * Convert.ToDouble(configs.StepsPerMMZ * stepMultiplier) * -1
+            dist = distance * (configs.StepsPerMMZ * stepMultiplier) * -1
         Else
-            dist = distance * Convert.ToDouble(configs.StepsPerMM * stepMultiplier)
+            dist = distance * (configs.StepsPerMM * stepMultiplier)
         End If
 
         ' A False direction reverses the sign, including for Z, where the value is already
@@ -345,7 +345,7 @@ Public Class StageController2or3
     Public Sub writeJoystickProgram(ByVal drive As Char, ByVal joystickSlow As String, ByVal joystickMedium As String, ByVal joystickFast As String)
         ' II is read before loading because the program ends with "II=0". It is written back
         ' afterwards only if the reply is longer than one character.
-        Dim int10 As String = getvar("II", drive)
+        Dim previousII As String = getvar("II", drive)
         Dim fst As String 'fast acceleration
         Dim mainacc As String ' main acceleration
         fst = "512"
@@ -361,9 +361,9 @@ Public Class StageController2or3
         End If
         addCommands(JoystickProgram, drive)
         If threadActive = False Then executeCommands()
-        If Not int10 Is Nothing Then
-            If int10.Length > 1 Then
-                SetVariable("II", int10, drive)
+        If Not previousII Is Nothing Then
+            If previousII.Length > 1 Then
+                SetVariable("II", previousII, drive)
             End If
         End If
     End Sub
@@ -427,9 +427,9 @@ Public Class StageController2or3
         ' the drives send on their own.
         If command.Equals("") Then
             SyncLock sendlock
-                Dim out2 As String = serial.ReadExisting()
-                findstring(out2)
-                ret = out2
+                Dim reply As String = serial.ReadExisting()
+                findstring(reply)
+                ret = reply
             End SyncLock
             Return ret
         Else
@@ -437,30 +437,30 @@ Public Class StageController2or3
                 serial.Write(vbLf)
                 ' Each line is addressed by prefixing the drive letter.
                 serial.Write(drive.ToString() + command + vbLf)
-                Dim out2 As String = serial.ReadExisting()
+                Dim reply As String = serial.ReadExisting()
                 Dim ctr As Integer = 0
                 ' Waits for the prompt ending ">" or "?" after a line feed, polling every 3 ms: at
                 ' least 60 ms at the default 20 polls, 600 ms at 200. On timeout the partial reply
                 ' is still returned.
-                While Not ((out2.EndsWith(vbLf + ">")) Or out2.EndsWith(vbLf + "?")) And ctr < timeout
+                While Not ((reply.EndsWith(vbLf + ">")) Or reply.EndsWith(vbLf + "?")) And ctr < timeout
                     Thread.Sleep(3)
-                    out2 = out2 + serial.ReadExisting
+                    reply = reply + serial.ReadExisting
                     ctr = ctr + 1
                 End While
                 ' driveOutput is Nothing only while init probes the drives, so those replies come
                 ' back raw, without logging or message parsing.
                 If driveOutput Is Nothing Then
-                    Return out2
+                    Return reply
                 End If
                 If ctr >= timeout Then
                     logs.log("Timed out waiting for a response.")
                     timeoutcounter = timeoutcounter + 1
                 End If
-                logs.log("Received response: " & out2)
+                logs.log("Received response: " & reply)
                 ' Replies are not scanned in program mode, so brace text coming back while program
                 ' lines are loaded is not raised as a message.
-                If Not ProgramMode.Item(drive) Then findstring(out2)
-                ret = out2
+                If Not ProgramMode.Item(drive) Then findstring(reply)
+                ret = reply
 
                 ' ProgramRunning follows only these exact strings. stopAll reads it to decide
                 ' whether to decrement P1.
@@ -646,13 +646,13 @@ Public Class StageController2or3
 
     Public Sub showSetup(ByVal parent As IWin32Window)
         Dim dia As New SetupDialog(Me)
-        Dim diar As DialogResult = dia.ShowDialog(parent)
+        dia.ShowDialog(parent)
         dia.Dispose()
     End Sub
 
     Public Sub showSetup()
         Dim dia As New SetupDialog(Me)
-        Dim diar As DialogResult = dia.ShowDialog
+        dia.ShowDialog()
         dia.Dispose()
     End Sub
 
@@ -808,25 +808,25 @@ Public Class StageController2or3
                 Thread.Sleep(20)
             End If
         End While
-        Dim notfinished As Boolean = False 'Boolean to see if the thread should stop executing soon
+        Dim allDone As Boolean = False 'Boolean to see if the thread should stop executing soon
         Dim moving As New Hashtable 'Boolean to see if a move command is running
         Dim criticalMove As New Hashtable 'Boolean to see if it is a move command that is running
-        Dim slep As New Hashtable 'Time to sleep until
+        Dim sleepUntil As New Hashtable 'Time to sleep until
         For j As Integer = 0 To drives.Length
             moving(j) = False 'Set each drive to start not moving
             criticalMove(j) = False 'Set each drive to not executing a critical move
-            slep(j) = Now
+            sleepUntil(j) = Now
         Next j
         Try
             ' Each pass first polls moving drives, then sends at most one command per drive.
             ' Passes repeat until one finds nothing moving and nothing queued.
-            While Not notfinished
+            While Not allDone
                 'Loop through each drive (X, Y and Z) that i am interested in and do a few things.
-                notfinished = True
+                allDone = True
                 For Each drive As Char In drives
                     If drive = "Z" And Not configs.stageHasZ Then Continue For
                     If moving(drive) Then 'If the drive is moving
-                        notfinished = False 'Set notfinished to False to finish the thread. Saying "there ya go, do one more pass
+                        allDone = False 'Not done while a drive moves: do one more pass
                         Try
                             If Not IsMotorMoving(drive) Then
                                 moving(drive) = False 'Set the moving variable to false to execute commands
@@ -855,10 +855,10 @@ Public Class StageController2or3
                     If drive = "Z" And Not configs.stageHasZ Then Continue For
                     Dim drivecommands As Queue = commandQueues(drive)
                     If drivecommands.Count > 0 Then
-                        notfinished = False
+                        allDone = False
                         ' A drive sends only when it is not moving, not held at a SYNC and past
                         ' any SLEEP deadline, so drives run independently between SYNC points.
-                        If Not moving(drive) And Not criticalMove(drive) And slep(drive) < Now Then
+                        If Not moving(drive) And Not criticalMove(drive) And sleepUntil(drive) < Now Then
                             currentcommand = drivecommands.Dequeue() ' Remove the next command to execute
                             If currentcommand.Length > 0 Then logs.log("Sent command: " & drive.ToString & currentcommand & vbNewLine)
                             ' A drive that dequeues SYNC is held until every present drive has
@@ -881,17 +881,17 @@ Public Class StageController2or3
                             ElseIf currentcommand.StartsWith("SLEEP") Then
                                 ' SLEEP delays only this drive; the number after the last space is
                                 ' milliseconds.
-                                slep(drive) = Now.AddMilliseconds(CInt(currentcommand.Split(" ").Last))
+                                sleepUntil(drive) = Now.AddMilliseconds(CInt(currentcommand.Split(" ").Last))
                             ElseIf currentcommand.StartsWith("MX") Then
 
                                 ' Moves to the lower of current + relative and absolute +
                                 ' relative. Example: current 8000, relative -1000, absolute 5000
                                 ' gives MA 4000.
                                 Dim current As Long = Long.Parse(getvar("P", drive))
-                                Dim range As Long = Long.Parse(currentcommand.Split(" ")(1))
-                                Dim greater As Long = Math.Min(range + current, range + Long.Parse(currentcommand.Split(" ")(2)))
+                                Dim relative As Long = Long.Parse(currentcommand.Split(" ")(1))
+                                Dim target As Long = Math.Min(relative + current, relative + Long.Parse(currentcommand.Split(" ")(2)))
                                 moving(drive) = True
-                                SendCommand("MA " & greater.ToString, drive)
+                                SendCommand("MA " & target.ToString, drive)
 
                             Else
                                 ' "PG 1" and "PG" both toggle, so they must come in pairs.
@@ -919,7 +919,7 @@ Public Class StageController2or3
                 SyncLock execlock
                     ' stopAll sets this. Every queue is cleared and the run ends after this pass.
                     If stopexecuting Then
-                        notfinished = True
+                        allDone = True
                         For Each dr As Char In drives
                             Dim que As Queue = commandQueues(dr)
                             que.Clear()
@@ -960,8 +960,7 @@ Public Class StageController2or3
             ' Only one background thread is started. Turning async off just clears the flag, and
             ' the thread ends after its current run.
             If Not threadActive Then
-                Dim scompat As New ThreadStart(AddressOf executeCommandsUntilKilled)
-                Dim executionthread As New Thread(scompat)
+                Dim executionthread As New Thread(AddressOf executeCommandsUntilKilled)
                 'This is the thread that runs the program automatically.
                 threadActive = True 'Set threadActive to true to start program
                 executionthread.Start()
