@@ -10,7 +10,7 @@ Public Class CheckPasswordDialog
         Me.Close()
     End Sub
     Private Sub TextBox1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox1.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             attempt()
         End If
         If e.KeyChar = Chr(27) Then

@@ -280,8 +280,7 @@ Partial Public Class Form1
     End Sub
     Private Sub DeleteSelectedPositionButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteSelectedPositionButton.Click
         If Me.PointsListBox.SelectedIndex > -1 Then
-            Dim x As Integer = Me.PointsListBox.SelectedIndex
-            configs.pointsinsteps.RemoveAt(x)
+            configs.pointsinsteps.RemoveAt(Me.PointsListBox.SelectedIndex)
             revisePoints()
             configs.programWasModified = True
         End If
@@ -483,7 +482,7 @@ Partial Public Class Form1
                             If configs.programEndedTime.AddSeconds(configs.programEndedInterval) < Now Then
                                 ' BeginInvoke queues the start on the UI thread and returns at
                                 ' once, so this loop keeps running while the program starts.
-                                go0Button.BeginInvoke(New Action(Of Boolean)(AddressOf startStageProgram), New Object() {True})
+                                go0Button.BeginInvoke(New Action(Of Boolean)(AddressOf startStageProgram), True)
                             End If
                         End If
                     Else

@@ -371,14 +371,14 @@ Partial Public Class Form1
 
         ' BeginInvoke runs these on the UI thread, so this method may be called from another
         ' thread. They are only queued, so needToSendDone can be set before they run.
-        go0Button.BeginInvoke(New Action(Of Boolean)(AddressOf setRunningProgram), New Object() {False})
-        go0Button.BeginInvoke(New Action(Of Boolean)(AddressOf allowMovement), New Object() {False})
+        go0Button.BeginInvoke(New Action(Of Boolean)(AddressOf setRunningProgram), False)
+        go0Button.BeginInvoke(New Action(Of Boolean)(AddressOf allowMovement), False)
         configs.needToSendDone = True
     End Sub
 
     Private Sub SetLoadPositionButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetLoadPositionButton.Click
         Dim r As DialogResult
-        r = MessageBox.Show("Really reset stage load position? " & Chr(13) & Chr(10) & "Make sure the stage homes properly and has not stalled.", "Confirm New Load Position", MessageBoxButtons.YesNo)
+        r = MessageBox.Show("Really reset stage load position? " & vbCrLf & "Make sure the stage homes properly and has not stalled.", "Confirm New Load Position", MessageBoxButtons.YesNo)
         If (r = Windows.Forms.DialogResult.Yes) Then
             ' P is the current position in steps. Long.Parse throws on a non-numeric reply, and
             ' CInt throws OverflowException beyond the Integer range.
@@ -398,8 +398,7 @@ Partial Public Class Form1
         configs.jsslow = Convert.ToInt32(JoystickSuperSlowNumbers.Value)
         If Not controller Is Nothing Then
             ' Old-style controllers get no super-slow variable; the value is only stored.
-            If configs.oldStyle Then
-            Else
+            If Not configs.oldStyle Then
                 controller.SetVariable("N1", configs.jsslow.ToString, "X"c)
                 controller.SetVariable("N1", configs.jsslow.ToString, "Y"c)
             End If
@@ -496,7 +495,7 @@ Partial Public Class Form1
         spd = New SetPasswordDialog
         spd.password = configs.UserPassword
         spd.ShowDialog()
-        configs.UserPassword = CStr(spd.password)
+        configs.UserPassword = spd.password
     End Sub
 
     Private Sub ChangeAdminPasswordButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChangeAdminPasswordButton.Click
@@ -504,7 +503,7 @@ Partial Public Class Form1
         spd = New SetPasswordDialog
         spd.password = configs.AdminPassword
         spd.ShowDialog()
-        configs.AdminPassword = CStr(spd.password)
+        configs.AdminPassword = spd.password
     End Sub
 
     Private Sub LogOutButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogOutButton.Click

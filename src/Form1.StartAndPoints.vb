@@ -381,7 +381,7 @@ Partial Public Class Form1
             NumberToScrollToNumbers.Value = 0
         End If
 
-        NumberToScrollToNumbers.Maximum = CDec(PointsListBox.Items.Count)
+        NumberToScrollToNumbers.Maximum = PointsListBox.Items.Count
     End Sub
 
     Function isPointOutOfBounds(ByVal p As String) As Boolean
@@ -581,12 +581,12 @@ Partial Public Class Form1
         Dim yPoint As Integer = Integer.Parse(splitPoint(1))
         ' Math.Round here rounds halves to even. For example, 1000 steps / 400 = 2.5 with 0 digits
         ' gives 2. Displayed and saved points lose precision below displayDigits.
-        Dim xMM As Double = System.Convert.ToDouble(Math.Round(xPoint / controller.getStepConversionFactor(), configs.displayDigits))
-        Dim yMM As Double = System.Convert.ToDouble(Math.Round(yPoint / controller.getStepConversionFactor(), configs.displayDigits))
+        Dim xMM As Double = Math.Round(xPoint / controller.getStepConversionFactor(), configs.displayDigits)
+        Dim yMM As Double = Math.Round(yPoint / controller.getStepConversionFactor(), configs.displayDigits)
 
         If configs.stageHasZ Then
             Dim zPoint As Integer = Integer.Parse(splitPoint(2))
-            Dim zMM As Double = System.Convert.ToDouble(Math.Round(zPoint / controller.getStepConversionFactorZ(), configs.displayDigits))
+            Dim zMM As Double = Math.Round(zPoint / controller.getStepConversionFactorZ(), configs.displayDigits)
             convertPointToMM = xMM.ToString(configs.displayDigitsFormat) & ", " & yMM.ToString(configs.displayDigitsFormat) & ", " & zMM.ToString(configs.displayDigitsFormat)
         Else
             convertPointToMM = xMM.ToString(configs.displayDigitsFormat) & ", " & yMM.ToString(configs.displayDigitsFormat)

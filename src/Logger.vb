@@ -94,8 +94,6 @@ Public Class Logger
             While toFlush IsNot Nothing
                 Dim sw As StreamWriter = Nothing
                 Try
-                    Dim error1 As ArrayList
-                    error1 = New ArrayList
                     ' The date comes from the time of writing, not the message timestamps. Month
                     ' and day are padded to two digits, so month 3 becomes "03". One reading of
                     ' the clock gives all three, so the name never mixes two dates.
@@ -123,7 +121,7 @@ Public Class Logger
                     End Try
                     failedWrites = failedWrites + 1
                     If failedWrites > 100 Then
-                        MessageBox.Show("Error writing log file: " + ex.Message + Chr(13) + Chr(10) + " --Some logs may have been discarded or written multiple times--")
+                        MessageBox.Show("Error writing log file: " + ex.Message + vbCrLf + " --Some logs may have been discarded or written multiple times--")
                         Exit Sub
                     End If
                 End Try

@@ -129,7 +129,7 @@ Friend Class SetupDialog
                     ' variableData holds the value as first read from the controller, so only
                     ' values edited since loading are sent.
                     If newVariableData(drive).Get(variable) <> variableData(drive).Get(variable) Then 'Variable has changed!
-                        controller.SetVariable(variable.ToString, newVariableData(drive).Get(variable), drive)
+                        controller.SetVariable(variable, newVariableData(drive).Get(variable), drive)
                     End If
                 Next
             End If
@@ -180,7 +180,7 @@ Friend Class SetupDialog
             ' Only unfetched variables are read, so returning to a drive keeps its edits and does
             ' not query the controller again.
             If newVariableData(selectedDrive).Get(variableNameString) Is Nothing Then
-                variableValue = controller.GetVariable(variableNameString.ToString, selectedDrive)
+                variableValue = controller.GetVariable(variableNameString, selectedDrive)
                 ' Both tables get the same value; variableData stays as the baseline that OK
                 ' compares against.
                 variableData(selectedDrive).Set(variableNameString, variableValue)
@@ -189,19 +189,19 @@ Friend Class SetupDialog
         Next
 
         For Each variableNameString In [Enum].GetNames(GetType(SetupDialog.VariableNames))
-            VariablesDataGrid.Rows.Add(variableNameString.ToString, DriveVariables.getDescription(variableNameString), newVariableData(selectedDrive).Get(variableNameString))
+            VariablesDataGrid.Rows.Add(variableNameString, DriveVariables.getDescription(variableNameString), newVariableData(selectedDrive).Get(variableNameString))
         Next
 
         For Each variableNameString In [Enum].GetNames(GetType(SetupDialog.ReadOnlyNames))
-            ReadOnlyDataGrid.Rows.Add(variableNameString.ToString, DriveVariables.getDescription(variableNameString), newVariableData(selectedDrive).Get(variableNameString))
+            ReadOnlyDataGrid.Rows.Add(variableNameString, DriveVariables.getDescription(variableNameString), newVariableData(selectedDrive).Get(variableNameString))
         Next
 
         For Each variableNameString In [Enum].GetNames(GetType(SetupDialog.AdvancedNames))
-            AdvancedDataGrid.Rows.Add(variableNameString.ToString, DriveVariables.getDescription(variableNameString), newVariableData(selectedDrive).Get(variableNameString))
+            AdvancedDataGrid.Rows.Add(variableNameString, DriveVariables.getDescription(variableNameString), newVariableData(selectedDrive).Get(variableNameString))
         Next
 
         For Each variableNameString In [Enum].GetNames(GetType(SetupDialog.UserNames))
-            UserDefinedDataGrid.Rows.Add(variableNameString.ToString, DriveVariables.getDescription(variableNameString), newVariableData(selectedDrive).Get(variableNameString))
+            UserDefinedDataGrid.Rows.Add(variableNameString, DriveVariables.getDescription(variableNameString), newVariableData(selectedDrive).Get(variableNameString))
         Next
     End Sub
 
@@ -224,7 +224,7 @@ Friend Class SetupDialog
         Next
         ' Set and populated before SelectedIndex is set, so the event below finds the same drive
         ' and does not fill the grids again. At least one drive is needed.
-        selectedDrive = CChar(controller.drives(0))
+        selectedDrive = controller.drives(0)
         populateDataGrids()
         ListBox1.SelectedIndex = 0
     End Sub
