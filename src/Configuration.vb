@@ -91,35 +91,36 @@ Public Class Configuration
     ''' </summary>
     Private Const configFileName As String = "stage.ini"
     ''' <summary>
-    ''' Guards the file reads and writes in getlines, SaveFile, RPPS and WPPS.
+    ''' Guards the file reads and writes in getlines, SaveFile, RemovePrivateProfileString and
+    ''' WritePrivateProfileString.
     ''' </summary>
     Private FileWritingLock As New Object
 
-    Public Function GPPI(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal nDefault As Integer) As Integer
-        Dim sTemp As String = GPPS(lpApplicationName, lpKeyName, Nothing)
-        If sTemp Is Nothing Then Return nDefault
+    Public Function GetPrivateProfileInt(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal nDefault As Integer) As Integer
+        Dim value As String = GetPrivateProfileString(lpApplicationName, lpKeyName, Nothing)
+        If value Is Nothing Then Return nDefault
         ' Only a missing key falls back to nDefault. A present but non-numeric value makes
         ' Integer.Parse throw.
-        Return Integer.Parse(sTemp)
+        Return Integer.Parse(value)
     End Function
 
-    Public Function GPPB(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal nDefault As Boolean) As Boolean
-        Dim sTemp As String = GPPS(lpApplicationName, lpKeyName, Nothing)
-        If sTemp Is Nothing Then Return nDefault
+    Public Function GetPrivateProfileBool(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal nDefault As Boolean) As Boolean
+        Dim value As String = GetPrivateProfileString(lpApplicationName, lpKeyName, Nothing)
+        If value Is Nothing Then Return nDefault
         ' Boolean.Parse accepts only True or False, in any letter case. Anything else,
         ' including 1 or 0, throws instead of giving the default.
-        Return Boolean.Parse(sTemp)
+        Return Boolean.Parse(value)
     End Function
 
-    Private Function GPPD(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal nDefault As Double) As Double
-        Dim sTemp As String = GPPS(lpApplicationName, lpKeyName, Nothing)
-        If sTemp Is Nothing Then
+    Private Function GetPrivateProfileDouble(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal nDefault As Double) As Double
+        Dim value As String = GetPrivateProfileString(lpApplicationName, lpKeyName, Nothing)
+        If value Is Nothing Then
             Return nDefault
         End If
-        ' Unlike GPPI and GPPB, a malformed value here falls back to the default instead of
-        ' throwing.
+        ' Unlike GetPrivateProfileInt and GetPrivateProfileBool, a malformed value here falls back
+        ' to the default instead of throwing.
         Try
-            Return Double.Parse(sTemp)
+            Return Double.Parse(value)
         Catch ex As Exception
             Return nDefault
         End Try
@@ -129,18 +130,17 @@ Public Class Configuration
     ''' Reads the whole file on every call. The section name is compared case-insensitively.
     ''' lpDefault is returned when the section or the key is absent.
     ''' </summary>
-    Public Function GPPS(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String) As String
+    Public Function GetPrivateProfileString(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String) As String
         ' A missing or unreadable file gives an empty list here, so the loop finds nothing and
         ' the default is returned.
         Dim lines As ArrayList = getlines()
-        Dim iName As Boolean = False
-        Dim [Default] As String = lpDefault
+        Dim inSection As Boolean = False
 
         For iLine As Integer = 0 To lines.Count - 1
             If lines(iLine).StartsWith("[") Then
-                If Not iName Then
+                If Not inSection Then
                     If String.Equals(lines(iLine), "[" & lpApplicationName & "]", System.StringComparison.CurrentCultureIgnoreCase) Then
-                        iName = True
+                        inSection = True
                     End If
                 Else
                     ' Only the first section with this name is searched. The next header ends
@@ -148,37 +148,36 @@ Public Class Configuration
                     ' ignored.
                     Exit For
                 End If
-            ElseIf iName Then
+            ElseIf inSection Then
                 ' The prefix includes "=", so STAGE_VM never matches a STAGE_VM_Z line. A key
                 ' written with a space before "=", or with leading blanks on the line, is
                 ' never found.
                 If lines(iLine).StartsWith(lpKeyName & "=", StringComparison.CurrentCultureIgnoreCase) Then
                     ' The value is everything after the first "=", trimmed. "STAGE_VM=
                     ' 1250000" gives "1250000", and "K=a=b" gives "a=b".
-                    [Default] = lines(iLine).Remove(0, lines(iLine).IndexOf("=") + 1).trim()
-                    Return [Default]
+                    Return lines(iLine).Remove(0, lines(iLine).IndexOf("=") + 1).trim()
                 End If
             End If
         Next
-        Return [Default]
+        Return lpDefault
     End Function
 
-    Public Sub RPPS(ByVal lpApplicationName As String, ByVal lpKeyName As String)
+    Public Sub RemovePrivateProfileString(ByVal lpApplicationName As String, ByVal lpKeyName As String)
         SyncLock FileWritingLock
             Dim lines As ArrayList = getlines()
-            Dim iName As Boolean = False
-            ' The same section scan as GPPS: a match is searched only between the wanted header
-            ' and the next one.
+            Dim inSection As Boolean = False
+            ' The same section scan as GetPrivateProfileString: a match is searched only between the
+            ' wanted header and the next one.
             For iLine As Integer = 0 To lines.Count - 1
                 If lines(iLine).StartsWith("[") Then
-                    If Not iName Then
+                    If Not inSection Then
                         If String.Equals(lines(iLine), "[" & lpApplicationName & "]", System.StringComparison.CurrentCultureIgnoreCase) Then
-                            iName = True
+                            inSection = True
                         End If
                     Else
                         Exit Sub
                     End If
-                ElseIf iName Then
+                ElseIf inSection Then
 
                     If lines(iLine).StartsWith(lpKeyName & "=", StringComparison.CurrentCultureIgnoreCase) Then
                         ' Only the first matching key in the section is removed. The file is
@@ -194,20 +193,20 @@ Public Class Configuration
         End SyncLock
     End Sub
 
-    Public Sub WPPS(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpstring As String, Optional ByVal writeOnlyIfKeyNotThere As Boolean = False)
+    Public Sub WritePrivateProfileString(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpstring As String, Optional ByVal writeOnlyIfKeyNotThere As Boolean = False)
         SyncLock FileWritingLock
             Dim lines As ArrayList = getlines()
-            ' The key is written as "key= value". GPPS trims the space away, so the value reads
-            ' back unchanged.
+            ' The key is written as "key= value". GetPrivateProfileString trims the space away, so
+            ' the value reads back unchanged.
             Dim writeString As String = lpKeyName & "= " & lpstring
-            Dim NameSection As Boolean = True
+            Dim lookingForSection As Boolean = True
             Dim writeLine As Boolean = True
             For iLine As Integer = 0 To lines.Count - 1
 
                 If lines(iLine).StartsWith("[") Then                     ' a new section
-                    If NameSection Then                                 ' Check if we are already looking at the desired section
+                    If lookingForSection Then                           ' Check if we are already looking at the desired section
                         If String.Equals(lines(iLine), "[" & lpApplicationName & "]", System.StringComparison.CurrentCultureIgnoreCase) Then 'Its the desired section
-                            NameSection = False
+                            lookingForSection = False
                         End If
                     Else
                         ' The wanted section ended without the key. Inserting before the next
@@ -218,7 +217,7 @@ Public Class Configuration
                         writeLine = False
                         Exit For
                     End If
-                ElseIf Not NameSection Then                             ' a real line
+                ElseIf Not lookingForSection Then                       ' a real line
                     If lines(iLine).StartsWith(lpKeyName & "=", StringComparison.CurrentCultureIgnoreCase) Then   ' the actual key
                         ' With writeOnlyIfKeyNotThere, an existing value is left as it is and only
                         ' a missing key is added.
@@ -232,10 +231,10 @@ Public Class Configuration
             Next
 
 
-            ' NameSection is still True only if the header was never seen. A new section is
+            ' lookingForSection is still True only if the header was never seen. A new section is
             ' then appended at the end with the key after it. If the section was the last one
             ' in the file, only the key line is appended.
-            If NameSection Then
+            If lookingForSection Then
                 lines.Add("[" & lpApplicationName & "]")
             End If
             If writeLine Then
@@ -268,8 +267,8 @@ Public Class Configuration
                         End If
                     End While
                 Catch ex As Exception
-                    ' A read that fails partway must not pass for the whole file: WPPS would
-                    ' write the partial list back over it.
+                    ' A read that fails partway must not pass for the whole file:
+                    ' WritePrivateProfileString would write the partial list back over it.
                     sr.Close()
                     Throw
                 End Try
@@ -306,105 +305,105 @@ Public Class Configuration
     End Sub
 
     Public Sub load()
-        comport = GPPS("STAGE_CONTROLLER", "COMPORT", "COM1")
-        vm = GPPI("STAGE_CONTROLLER", "STAGE_VM", 1250000)
-        hm = GPPI("STAGE_CONTROLLER", "STAGE_HM", 600000)
-        A = GPPI("STAGE_CONTROLLER", "STAGE_A", 5000000)
-        D = GPPI("STAGE_CONTROLLER", "STAGE_D", 5000000)
-        vmZ = GPPI("STAGE_CONTROLLER", "STAGE_VM_Z", 600000)
-        hmZ = GPPI("STAGE_CONTROLLER", "STAGE_HM_Z", 300000)
-        AZ = GPPI("STAGE_CONTROLLER", "STAGE_A_Z", 5000000)
-        DZ = GPPI("STAGE_CONTROLLER", "STAGE_D_Z", 5000000)
-        jfast = GPPI("STAGE_CONTROLLER", "JOYSTICK_FAST_SPEED", 1200)
-        jslow = GPPI("STAGE_CONTROLLER", "JOYSTICK_SLOW_SPEED", 300)
-        jsslow = GPPI("STAGE_CONTROLLER", "JOYSTICK_SUPER_SLOW_SPEED", 20)
-        jfastz = GPPI("STAGE_CONTROLLER", "JOYSTICK_FAST_SPEED_Z", 1200)
-        jslowz = GPPI("STAGE_CONTROLLER", "JOYSTICK_SLOW_SPEED_Z", 300)
-        jsslowz = GPPI("STAGE_CONTROLLER", "JOYSTICK_SUPER_SLOW_SPEED_Z", 20)
-        InvertXWhenMoving = GPPB("STAGE_CONTROLLER", "InvertXWhenMoving", False)
-        InvertYWhenMoving = GPPB("STAGE_CONTROLLER", "InvertYWhenMoving", True)
-        useZToMove = GPPB("STAGE_CONTROLLER", "UseZToMove", False)
-        moveZupDistance = GPPI("STAGE_CONTROLLER", "MoveZUpDistance", 102400)
-        moveZup = GPPB("STAGE_CONTROLLER", "MoveZUp", False)
-        SavedProgramDirectory = GPPS("STAGE_CONTROLLER", "DefaultProgramLocation", "C:\Elvovia\Saved Position Programs")
-        AutoMoveNextPosition = GPPB("STAGE_CONTROLLER", "AutoMoveNextPosition", False)
-        AutoRunProgram = GPPB("STAGE_CONTROLLER", "AutoRunProgram", False)
-        homeStageWhenProgramRuns = GPPB("STAGE_CONTROLLER", "RehomeOnProgramRun", False)
-        lastMoveEndedInterval = GPPI("STAGE_CONTROLLER", "AutoMoveNextPositionInterval", 15)
-        programEndedInterval = GPPI("STAGE_CONTROLLER", "AutoRunProgramInterval", 15)
-        StepsPerMM = GPPI("STAGE_CONTROLLER", "StepConvert", 25600)
-        StepsPerMMZ = GPPI("STAGE_CONTROLLER", "StepConvertZ", 25600)
-        inMetric = GPPB("STAGE_CONTROLLER", "UseMetric", True)
-        displayDigits = GPPI("STAGE_CONTROLLER", "DisplayDigits", 3)
+        comport = GetPrivateProfileString("STAGE_CONTROLLER", "COMPORT", "COM1")
+        vm = GetPrivateProfileInt("STAGE_CONTROLLER", "STAGE_VM", 1250000)
+        hm = GetPrivateProfileInt("STAGE_CONTROLLER", "STAGE_HM", 600000)
+        A = GetPrivateProfileInt("STAGE_CONTROLLER", "STAGE_A", 5000000)
+        D = GetPrivateProfileInt("STAGE_CONTROLLER", "STAGE_D", 5000000)
+        vmZ = GetPrivateProfileInt("STAGE_CONTROLLER", "STAGE_VM_Z", 600000)
+        hmZ = GetPrivateProfileInt("STAGE_CONTROLLER", "STAGE_HM_Z", 300000)
+        AZ = GetPrivateProfileInt("STAGE_CONTROLLER", "STAGE_A_Z", 5000000)
+        DZ = GetPrivateProfileInt("STAGE_CONTROLLER", "STAGE_D_Z", 5000000)
+        jfast = GetPrivateProfileInt("STAGE_CONTROLLER", "JOYSTICK_FAST_SPEED", 1200)
+        jslow = GetPrivateProfileInt("STAGE_CONTROLLER", "JOYSTICK_SLOW_SPEED", 300)
+        jsslow = GetPrivateProfileInt("STAGE_CONTROLLER", "JOYSTICK_SUPER_SLOW_SPEED", 20)
+        jfastz = GetPrivateProfileInt("STAGE_CONTROLLER", "JOYSTICK_FAST_SPEED_Z", 1200)
+        jslowz = GetPrivateProfileInt("STAGE_CONTROLLER", "JOYSTICK_SLOW_SPEED_Z", 300)
+        jsslowz = GetPrivateProfileInt("STAGE_CONTROLLER", "JOYSTICK_SUPER_SLOW_SPEED_Z", 20)
+        InvertXWhenMoving = GetPrivateProfileBool("STAGE_CONTROLLER", "InvertXWhenMoving", False)
+        InvertYWhenMoving = GetPrivateProfileBool("STAGE_CONTROLLER", "InvertYWhenMoving", True)
+        useZToMove = GetPrivateProfileBool("STAGE_CONTROLLER", "UseZToMove", False)
+        moveZupDistance = GetPrivateProfileInt("STAGE_CONTROLLER", "MoveZUpDistance", 102400)
+        moveZup = GetPrivateProfileBool("STAGE_CONTROLLER", "MoveZUp", False)
+        SavedProgramDirectory = GetPrivateProfileString("STAGE_CONTROLLER", "DefaultProgramLocation", "C:\Elvovia\Saved Position Programs")
+        AutoMoveNextPosition = GetPrivateProfileBool("STAGE_CONTROLLER", "AutoMoveNextPosition", False)
+        AutoRunProgram = GetPrivateProfileBool("STAGE_CONTROLLER", "AutoRunProgram", False)
+        homeStageWhenProgramRuns = GetPrivateProfileBool("STAGE_CONTROLLER", "RehomeOnProgramRun", False)
+        lastMoveEndedInterval = GetPrivateProfileInt("STAGE_CONTROLLER", "AutoMoveNextPositionInterval", 15)
+        programEndedInterval = GetPrivateProfileInt("STAGE_CONTROLLER", "AutoRunProgramInterval", 15)
+        StepsPerMM = GetPrivateProfileInt("STAGE_CONTROLLER", "StepConvert", 25600)
+        StepsPerMMZ = GetPrivateProfileInt("STAGE_CONTROLLER", "StepConvertZ", 25600)
+        inMetric = GetPrivateProfileBool("STAGE_CONTROLLER", "UseMetric", True)
+        displayDigits = GetPrivateProfileInt("STAGE_CONTROLLER", "DisplayDigits", 3)
         ' Values outside 1 to 6 fall back to 3. A stored 9 or 0 is read as 3.
         If displayDigits > 6 Or displayDigits < 1 Then displayDigits = 3
-        offsetx = GPPI("STAGE_CONTROLLER", "HomeX", 0)
-        offsety = GPPI("STAGE_CONTROLLER", "HomeY", 0)
-        offsetz = GPPI("STAGE_CONTROLLER", "HomeZ", 0)
-        maxx = GPPI("STAGE_CONTROLLER", "MaxX", 0)
-        maxy = GPPI("STAGE_CONTROLLER", "MaxY", 0)
-        LimitSwitchBuffer = GPPI("STAGE_CONTROLLER", "LimitSwitchBuffer", 25600)
-        loadPositionX = GPPI("STAGE_CONTROLLER", "LoadX", 0)
-        loadPositionY = GPPI("STAGE_CONTROLLER", "LoadY", 0)
-        IPPortNumber = GPPI("STAGE_CONTROLLER", "IP_PORT_NUMBER", 8720)
-        UDPPortNumber = GPPI("STAGE_CONTROLLER", "UDP_PORT_NUMBER", 8721)
-        enableLoader = GPPB("STAGE_CONTROLLER", "ENABLE_LOADER", False)
-        moveLoadPositionAfterProgram = GPPB("STAGE_CONTROLLER", "MOVE_LOAD_POSITION", True)
-        StartProgramOnLoad = GPPB("STAGE_CONTROLLER", "START_ON_LOAD", False)
-        UserPassword = GPPS("APPLICATION", "UserPassword", "")
-        AdminPassword = GPPS("APPLICATION", "AdminPassword", "")
-        enableOperatorInterface = GPPB("STAGE_CONTROLLER", "ENABLE_OPERATOR_INTERFACE", False)
+        offsetx = GetPrivateProfileInt("STAGE_CONTROLLER", "HomeX", 0)
+        offsety = GetPrivateProfileInt("STAGE_CONTROLLER", "HomeY", 0)
+        offsetz = GetPrivateProfileInt("STAGE_CONTROLLER", "HomeZ", 0)
+        maxx = GetPrivateProfileInt("STAGE_CONTROLLER", "MaxX", 0)
+        maxy = GetPrivateProfileInt("STAGE_CONTROLLER", "MaxY", 0)
+        LimitSwitchBuffer = GetPrivateProfileInt("STAGE_CONTROLLER", "LimitSwitchBuffer", 25600)
+        loadPositionX = GetPrivateProfileInt("STAGE_CONTROLLER", "LoadX", 0)
+        loadPositionY = GetPrivateProfileInt("STAGE_CONTROLLER", "LoadY", 0)
+        IPPortNumber = GetPrivateProfileInt("STAGE_CONTROLLER", "IP_PORT_NUMBER", 8720)
+        UDPPortNumber = GetPrivateProfileInt("STAGE_CONTROLLER", "UDP_PORT_NUMBER", 8721)
+        enableLoader = GetPrivateProfileBool("STAGE_CONTROLLER", "ENABLE_LOADER", False)
+        moveLoadPositionAfterProgram = GetPrivateProfileBool("STAGE_CONTROLLER", "MOVE_LOAD_POSITION", True)
+        StartProgramOnLoad = GetPrivateProfileBool("STAGE_CONTROLLER", "START_ON_LOAD", False)
+        UserPassword = GetPrivateProfileString("APPLICATION", "UserPassword", "")
+        AdminPassword = GetPrivateProfileString("APPLICATION", "AdminPassword", "")
+        enableOperatorInterface = GetPrivateProfileBool("STAGE_CONTROLLER", "ENABLE_OPERATOR_INTERFACE", False)
 
     End Sub
 
     ''' <summary>
-    ''' Each WPPS call rereads and rewrites the whole file, so this performs 42 full rewrites,
-    ''' one per key.
+    ''' Each WritePrivateProfileString call rereads and rewrites the whole file, so this performs 42
+    ''' full rewrites, one per key.
     ''' </summary>
     Public Sub saveAll()
-        WPPS("STAGE_CONTROLLER", "STAGE_VM", vm.ToString)
-        WPPS("STAGE_CONTROLLER", "STAGE_HM", hm.ToString)
-        WPPS("STAGE_CONTROLLER", "STAGE_A", A.ToString)
-        WPPS("STAGE_CONTROLLER", "STAGE_D", D.ToString)
-        WPPS("STAGE_CONTROLLER", "STAGE_VM_Z", vmZ.ToString)
-        WPPS("STAGE_CONTROLLER", "STAGE_HM_Z", hmZ.ToString)
-        WPPS("STAGE_CONTROLLER", "STAGE_A_Z", AZ.ToString)
-        WPPS("STAGE_CONTROLLER", "STAGE_D_Z", DZ.ToString)
-        WPPS("STAGE_CONTROLLER", "JOYSTICK_FAST_SPEED", jfast.ToString)
-        WPPS("STAGE_CONTROLLER", "JOYSTICK_SLOW_SPEED", jslow.ToString)
-        WPPS("STAGE_CONTROLLER", "JOYSTICK_SUPER_SLOW_SPEED", jsslow.ToString)
-        WPPS("STAGE_CONTROLLER", "JOYSTICK_FAST_SPEED_Z", jfastz.ToString)
-        WPPS("STAGE_CONTROLLER", "JOYSTICK_SLOW_SPEED_Z", jslowz.ToString)
-        WPPS("STAGE_CONTROLLER", "JOYSTICK_SUPER_SLOW_SPEED_Z", jsslowz.ToString)
-        WPPS("STAGE_CONTROLLER", "COMPORT", comport)
-        WPPS("STAGE_CONTROLLER", "InvertXWhenMoving", InvertXWhenMoving.ToString)
-        WPPS("STAGE_CONTROLLER", "InvertYWhenMoving", InvertYWhenMoving.ToString)
-        WPPS("STAGE_CONTROLLER", "UseZToMove", useZToMove.ToString)
-        WPPS("STAGE_CONTROLLER", "MoveZUp", moveZup.ToString)
-        WPPS("STAGE_CONTROLLER", "MoveZUpDistance", moveZupDistance.ToString)
-        WPPS("STAGE_CONTROLLER", "DefaultProgramLocation", SavedProgramDirectory)
-        WPPS("STAGE_CONTROLLER", "AutoMoveNextPosition", AutoMoveNextPosition.ToString)
-        WPPS("STAGE_CONTROLLER", "AutoRunProgram", AutoRunProgram.ToString)
-        WPPS("STAGE_CONTROLLER", "RehomeOnProgramRun", homeStageWhenProgramRuns.ToString)
-        WPPS("STAGE_CONTROLLER", "AutoMoveNextPositionInterval", lastMoveEndedInterval.ToString)
-        WPPS("STAGE_CONTROLLER", "AutoRunProgramInterval", programEndedInterval.ToString)
-        WPPS("STAGE_CONTROLLER", "UseMetric", inMetric.ToString)
-        WPPS("STAGE_CONTROLLER", "StepConvert", StepsPerMM.ToString)
-        WPPS("STAGE_CONTROLLER", "StepConvertZ", StepsPerMMZ.ToString)
-        WPPS("STAGE_CONTROLLER", "DisplayDigits", displayDigits.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "STAGE_VM", vm.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "STAGE_HM", hm.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "STAGE_A", A.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "STAGE_D", D.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "STAGE_VM_Z", vmZ.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "STAGE_HM_Z", hmZ.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "STAGE_A_Z", AZ.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "STAGE_D_Z", DZ.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "JOYSTICK_FAST_SPEED", jfast.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "JOYSTICK_SLOW_SPEED", jslow.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "JOYSTICK_SUPER_SLOW_SPEED", jsslow.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "JOYSTICK_FAST_SPEED_Z", jfastz.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "JOYSTICK_SLOW_SPEED_Z", jslowz.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "JOYSTICK_SUPER_SLOW_SPEED_Z", jsslowz.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "COMPORT", comport)
+        WritePrivateProfileString("STAGE_CONTROLLER", "InvertXWhenMoving", InvertXWhenMoving.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "InvertYWhenMoving", InvertYWhenMoving.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "UseZToMove", useZToMove.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "MoveZUp", moveZup.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "MoveZUpDistance", moveZupDistance.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "DefaultProgramLocation", SavedProgramDirectory)
+        WritePrivateProfileString("STAGE_CONTROLLER", "AutoMoveNextPosition", AutoMoveNextPosition.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "AutoRunProgram", AutoRunProgram.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "RehomeOnProgramRun", homeStageWhenProgramRuns.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "AutoMoveNextPositionInterval", lastMoveEndedInterval.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "AutoRunProgramInterval", programEndedInterval.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "UseMetric", inMetric.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "StepConvert", StepsPerMM.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "StepConvertZ", StepsPerMMZ.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "DisplayDigits", displayDigits.ToString)
         ' These integers go into a String parameter and are converted implicitly to their
         ' decimal text, the same text ToString gives.
-        WPPS("STAGE_CONTROLLER", "HomeX", offsetx)
-        WPPS("STAGE_CONTROLLER", "HomeY", offsety)
-        WPPS("STAGE_CONTROLLER", "HomeZ", offsetz)
-        WPPS("STAGE_CONTROLLER", "MaxX", maxx)
-        WPPS("STAGE_CONTROLLER", "MaxY", maxy)
-        WPPS("STAGE_CONTROLLER", "LimitSwitchBuffer", LimitSwitchBuffer)
-        WPPS("STAGE_CONTROLLER", "LoadX", loadPositionX)
-        WPPS("STAGE_CONTROLLER", "LoadY", loadPositionY)
-        WPPS("STAGE_CONTROLLER", "MOVE_LOAD_POSITION", moveLoadPositionAfterProgram.ToString)
-        WPPS("STAGE_CONTROLLER", "START_ON_LOAD", StartProgramOnLoad.ToString)
-        WPPS("APPLICATION", "UserPassword", UserPassword)
-        WPPS("APPLICATION", "AdminPassword", AdminPassword)
+        WritePrivateProfileString("STAGE_CONTROLLER", "HomeX", offsetx)
+        WritePrivateProfileString("STAGE_CONTROLLER", "HomeY", offsety)
+        WritePrivateProfileString("STAGE_CONTROLLER", "HomeZ", offsetz)
+        WritePrivateProfileString("STAGE_CONTROLLER", "MaxX", maxx)
+        WritePrivateProfileString("STAGE_CONTROLLER", "MaxY", maxy)
+        WritePrivateProfileString("STAGE_CONTROLLER", "LimitSwitchBuffer", LimitSwitchBuffer)
+        WritePrivateProfileString("STAGE_CONTROLLER", "LoadX", loadPositionX)
+        WritePrivateProfileString("STAGE_CONTROLLER", "LoadY", loadPositionY)
+        WritePrivateProfileString("STAGE_CONTROLLER", "MOVE_LOAD_POSITION", moveLoadPositionAfterProgram.ToString)
+        WritePrivateProfileString("STAGE_CONTROLLER", "START_ON_LOAD", StartProgramOnLoad.ToString)
+        WritePrivateProfileString("APPLICATION", "UserPassword", UserPassword)
+        WritePrivateProfileString("APPLICATION", "AdminPassword", AdminPassword)
     End Sub
 End Class

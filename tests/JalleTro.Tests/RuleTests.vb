@@ -16,26 +16,26 @@ Public Class RuleTests
         Dim c As New Configuration()
         Assert.Equal(3, c.vm)
         Assert.Equal(2, c.vmZ)
-        Assert.Equal("a=b", c.GPPS("STAGE_CONTROLLER", "K", Nothing))
+        Assert.Equal("a=b", c.GetPrivateProfileString("STAGE_CONTROLLER", "K", Nothing))
         Assert.Equal(0, c.maxx)
-        Assert.Equal(7, c.GPPI("NONE", "MaxX", 7))
+        Assert.Equal(7, c.GetPrivateProfileInt("NONE", "MaxX", 7))
         File.AppendAllText("stage.ini", "[APPLICATION]" & vbLf & "UserPassword=x" & vbLf & "[BAD]" & vbLf & "B=1" & vbLf)
-        Assert.Throws(Of FormatException)(Function() c.GPPB("BAD", "B", False))
+        Assert.Throws(Of FormatException)(Function() c.GetPrivateProfileBool("BAD", "B", False))
     End Sub
 
     <Fact>
     Public Sub KeysAreWrittenIntoTheirOwnSection()
         InEmptyFolder("[A]" & vbLf & "X=1" & vbLf & "[B]" & vbLf & "Y=2" & vbLf)
         Dim c As New Configuration()
-        c.WPPS("A", "Z", "3")
-        c.WPPS("B", "Y", "4")
-        c.WPPS("A", "X", "5", True)
-        c.WPPS("C", "W", "6")
-        c.RPPS("A", "X")
+        c.WritePrivateProfileString("A", "Z", "3")
+        c.WritePrivateProfileString("B", "Y", "4")
+        c.WritePrivateProfileString("A", "X", "5", True)
+        c.WritePrivateProfileString("C", "W", "6")
+        c.RemovePrivateProfileString("A", "X")
         Assert.Equal({"[A]", "Z= 3", "[B]", "Y= 4", "[C]", "W= 6"}, File.ReadAllLines("stage.ini"))
         ' A file that is there but can't be read is not taken for an empty one and written over.
         Using held As New FileStream("stage.ini", FileMode.Open, FileAccess.Read, FileShare.Write)
-            Assert.ThrowsAny(Of IOException)(Sub() c.WPPS("A", "Z", "7"))
+            Assert.ThrowsAny(Of IOException)(Sub() c.WritePrivateProfileString("A", "Z", "7"))
         End Using
         Assert.Equal({"[A]", "Z= 3", "[B]", "Y= 4", "[C]", "W= 6"}, File.ReadAllLines("stage.ini"))
     End Sub
