@@ -25,8 +25,7 @@ Partial Public Class Form1
         client = Nothing
 
         Try
-            Dim localAddr = IPAddress.Parse("127.0.0.1")
-            connection = New TcpListener(localAddr, configs.IPPortNumber)
+            connection = New TcpListener(IPAddress.Loopback, configs.IPPortNumber)
             connection.Start()
             client = connection.AcceptTcpClient()
             stream = client.GetStream()

@@ -382,12 +382,12 @@ Partial Public Class Form1
     Private Sub GetPositionTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetPositionTimer.Tick
         If configs.checker > 50 Then
             Try
-                Dim x As String = controller.GetVariable("ER", "X"c)
-                If x.Length > 0 Then
-                    Dim val As String = controller.GetVariable("PV", "X"c)
+                Dim errorX As String = controller.GetVariable("ER", "X"c)
+                If errorX.Length > 0 Then
+                    Dim programVersionX As String = controller.GetVariable("PV", "X"c)
                     ' The rehome check runs only when PV gives a reply other than "28" or empty
                     ' and no commands are queued on the controller.
-                    If Not val = "28" And Not val = "" And Not controller.commandsPending Then
+                    If Not programVersionX = "28" And Not programVersionX = "" And Not controller.commandsPending Then
                         ' Pushing the counter far negative keeps any Tick raised while
                         ' rehomeStageIfRequired runs from passing the poll check and starting a
                         ' second rehome.

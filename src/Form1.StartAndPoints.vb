@@ -14,8 +14,8 @@ Partial Public Class Form1
         logs = New Logger("StageLogs.txt")
         configs.ReaderThreadShutdown = True
         configs.WriterThreadShutdown = True
-        Dim t1 As Thread = New System.Threading.Thread(AddressOf Me.RunProgramThreadLoop)
-        t1.Start()
+        Dim runProgramThread As Thread = New System.Threading.Thread(AddressOf Me.RunProgramThreadLoop)
+        runProgramThread.Start()
 
         invokes = Queue.Synchronized(New Queue)
 
@@ -65,9 +65,9 @@ Partial Public Class Form1
         Else
             hideControls()
 
-            Dim parseAttempted As Boolean = True
-            ' Both the success path and the Catch set parseAttempted False, so the body runs once.
-            While parseAttempted
+            Dim tryingToStart As Boolean = True
+            ' Both the success path and the Catch set tryingToStart False, so the body runs once.
+            While tryingToStart
                 Try
                     controller = New StageController2or3(configs.comport, configs, logs)
 
@@ -182,16 +182,16 @@ Partial Public Class Form1
                     ' The position timer is only enabled once the stage has been sent home without
                     ' an exception.
                     controller.gohome()
-                    parseAttempted = False
+                    tryingToStart = False
                     GetPositionTimer.Enabled = True
                 Catch ex As Exception
                     MessageBox.Show("Failed to start! Check com port and ensure software not already running.")
                     logs.log(" Exception: " & ex.Message & ex.StackTrace)
                     logs.shutMeDown()
-                    Dim change_comp As New ComPortSelector
-                    change_comp.configs = configs
-                    change_comp.ShowDialog()
-                    parseAttempted = False
+                    Dim portSelector As New ComPortSelector
+                    portSelector.configs = configs
+                    portSelector.ShowDialog()
+                    tryingToStart = False
                     Me.Close()
                 End Try
             End While
@@ -530,21 +530,21 @@ Partial Public Class Form1
     Private Sub RecordButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RecordButton.Click
         Dim xStr As String
         Dim yStr As String
-        Dim xsteps As Integer = 1
-        Dim ysteps As Integer = 1
+        Dim xdir As Integer = 1
+        Dim ydir As Integer = 1
         If configs.InvertXWhenMoving Then
-            xsteps = -1
+            xdir = -1
         End If
         If configs.InvertYWhenMoving Then
-            ysteps = -1
+            ydir = -1
         End If
         Dim xPoint As Long
         Dim yPoint As Long
         ' X and Y are stored sign-flipped when inverted. moveToSelectedPoint flips them back, so a
         ' recorded point replays to the same place. Z is never flipped.
-        xPoint = controller.getXPos() * xsteps
+        xPoint = controller.getXPos() * xdir
         xStr = xPoint.ToString
-        yPoint = controller.getYPos() * ysteps
+        yPoint = controller.getYPos() * ydir
         yStr = yPoint.ToString
         Dim zStr As String
         Dim val As String
@@ -676,18 +676,18 @@ Partial Public Class Form1
     End Sub
 
     Private Sub SavePointsButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SavePointsButton.Click
-        Dim sfg As New SaveFileDialog
-        sfg.DefaultExt = "ixviro"
+        Dim saveDialog As New SaveFileDialog
+        saveDialog.DefaultExt = "ixviro"
         ' A missing saved-program directory falls back to the dialog's default location.
         If System.IO.Directory.Exists(SavedProgramDirectoryTextBox.Text) Then
-            sfg.InitialDirectory = SavedProgramDirectoryTextBox.Text
+            saveDialog.InitialDirectory = SavedProgramDirectoryTextBox.Text
         End If
-        If sfg.ShowDialog() = DialogResult.OK Then
+        If saveDialog.ShowDialog() = DialogResult.OK Then
             Dim xmlWrite As Xml.XmlWriter = Nothing
             Try
                 Dim settings As New Xml.XmlWriterSettings
                 settings.Indent = True
-                xmlWrite = Xml.XmlWriter.Create(sfg.FileName, settings)
+                xmlWrite = Xml.XmlWriter.Create(saveDialog.FileName, settings)
                 xmlWrite.WriteStartDocument()
                 ' Layout: Program holds UseMetric, then Home with X, Y and optional Z, then Points
                 ' with one Point per entry, each holding X, Y and optional Z.
